@@ -1,0 +1,3 @@
+Public Class TD
+
+End Class
