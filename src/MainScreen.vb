@@ -50,6 +50,35 @@ Public Class MainScreen
     Dim PanelTiles(,) As PanelTile
     Dim PreviousSelectedTileSymbol As Integer
 
+    Public Sub New()
+
+        InitializeComponent()
+
+        TrackForm = New frmInsertTrack
+        PointForm = New frmInsertPoint
+        TkSecForm = New frmInsertTkSec
+        Sig2Form = New frmInsert2AspSignal
+        Sig3Form = New frmInsert3AspSignal
+        Sig4Form = New frmInsert4AspSignal
+        ShuntSigForm = New frmInsertShuntSignal
+        IsolatedExitForm = New frmInsertIsolatedExit
+        MiscForm = New frmInsertMisc
+        MiscOPForm = New frmInsertMiscOutput
+        RoutesILForm = New frmILRouteList
+        RequestsILForm = New frmILRequestList
+        PointKeyForm = New frmInsertPointKey
+
+        UserRequestQueue = New Queue
+        Users = New SortedList
+        Connections = New SortedList
+        Delimiter = New Char() {","c}
+        Srv = New ServerClass
+        DataProcessing = New Processing
+        UpdateData = New Thread(AddressOf DataProcessing.ProcessData)
+        ReDim PanelTiles(79, 63)
+
+    End Sub
+
     Public Sub Initialise()
 
         Me.Text = mrcc & " [Design Mode]"                           ' Set the default variables for MRCCC
@@ -75,7 +104,7 @@ Public Class MainScreen
     ''' and signals. Only then are the dialog forms closed and the threads stopped. The save prompt
     ''' comes last.
     ''' </summary>
-    Private Sub frmMainScreen_Exit(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmMainScreen_Exit(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         If Mode <> 0 Then
             SwitchToDesignMode()  ' Keeping in anything but design mode on exit can cause problems

@@ -106,7 +106,7 @@ Public Class PointKey
     Public Function Validate() As Boolean
 
         ' The point ID must refer to an object of type Point.
-        If Startup.Data.CheckReference(AssociatedPointID) = Enums.Data.ObjectTypes.Point Then
+        If Startup.Data.CheckReference(AssociatedPointID) = DeviceType.Points Then
             Return True
         Else
             MessageBox.Show(AssociatedPointID & " is Not a Valid Point", Startup.mrcc)

@@ -186,8 +186,8 @@ Public Class Request
         If RequestWhenType = MISC_DEVICE Then 'Checks for specific element errors - This specific data element is only used when WhenType = MISC_DEVICE
             ' The trigger must resolve to a momentary controller or a state button; any other
             ' result from CheckReference is rejected.
-            If Not ((Startup.Data.CheckReference(RequestMiscID) = Enums.Data.ObjectTypes.MomentaryController) Or _
-            (Startup.Data.CheckReference(RequestMiscID) = Enums.Data.ObjectTypes.StateButton)) Then
+            If Not ((Startup.Data.CheckReference(RequestMiscID) = DeviceType.Misc) Or _
+            (Startup.Data.CheckReference(RequestMiscID) = DeviceType.Misc)) Then
                 ErrorMessage &= "Request " & RequestName & ": Misc. Device ID " & RequestMiscID & " is not a Valid Misc. Device" & vbCrLf
             End If
         End If
@@ -207,7 +207,7 @@ Public Class Request
             End If
         End If
         If RequestActionType = POINT_REQ Then   'Checks for specific element errors - This specific data element is only used when ActionType = POINT_REQ
-            If Startup.Data.CheckReference(RequestPoint) <> Enums.Data.ObjectTypes.Point Then
+            If Startup.Data.CheckReference(RequestPoint) <> DeviceType.Points Then
                 ErrorMessage &= "Request " & RequestName & ": Requested Point " & RequestPoint & " does not exist" & vbCrLf
             End If
         End If

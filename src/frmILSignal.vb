@@ -73,8 +73,8 @@ Public Class frmILSignal
             If Data.CheckRouteExists(ListBox1.Items(count)) = False Then errorStr = errorStr & ListBox1.Items(count) & " is Not a Valid Route" & Chr(13) & Chr(10)
         Next count
         ' The Misc fields are optional, so an empty one is not checked.
-        If fILMiscTrue.Text <> "" Then If Data.CheckReference(fILMiscTrue.Text) <> ItemType.Misc Then errorStr = errorStr & fILMiscTrue.Text & " is Not a Valid Misc. Device" & Chr(13) & Chr(10)
-        If fILMiscFalse.Text <> "" Then If Data.CheckReference(fILMiscFalse.Text) <> ItemType.Misc Then errorStr = errorStr & fILMiscFalse.Text & " is Not a Valid Misc. Device" & Chr(13) & Chr(10)
+        If fILMiscTrue.Text <> "" Then If Data.CheckReference(fILMiscTrue.Text) <> DeviceType.Misc Then errorStr = errorStr & fILMiscTrue.Text & " is Not a Valid Misc. Device" & Chr(13) & Chr(10)
+        If fILMiscFalse.Text <> "" Then If Data.CheckReference(fILMiscFalse.Text) <> DeviceType.Misc Then errorStr = errorStr & fILMiscFalse.Text & " is Not a Valid Misc. Device" & Chr(13) & Chr(10)
         If errorStr <> "" Then
             'errors present
             System.Windows.Forms.MessageBox.Show("Aspect Conditions are not Valid: -" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & errorStr, mrcc)

@@ -44,6 +44,139 @@ Partial Public Class frmInsertMisc
 
     End Function
 
+    Private Function MiscID(ByVal Misc As StaticMisc) As String
+
+        Return CType(Misc, IMisc).ID
+
+    End Function
+
+    ''' <summary>
+    ''' The type buttons in type code order: Switch, Control 1 to 4, LED 5 to 8, A Button, Hidden.
+    ''' </summary>
+    Private Function TypeButtons() As RadioButton()
+
+        Return New RadioButton() {RadioButton1, RadioButton2, RadioButton3, RadioButton4, RadioButton5, RadioButton6, _
+            RadioButton7, RadioButton8, RadioButton9, RadioButton10, RadioButton11}
+
+    End Function
+
+    Private Sub CreateUpdateButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        If TempObject.Validate() Then
+            If ObjectLocation = -1 Then
+                ' Create New Object
+                ObjectLocation = CInt(Startup.Data.Devices(ObjectType).Add(New StaticMisc(DisplayLimits.CurrentX, DisplayLimits.CurrentY, _
+                    MiscID(TempObject), TempObject.TypeCode, TempObject.RPCRef)))
+                Startup.Data.DeviceIndex(DisplayLimits.CurrentX, DisplayLimits.CurrentY, 0) = ObjectType
+                Startup.Data.DeviceIndex(DisplayLimits.CurrentX, DisplayLimits.CurrentY, 1) = ObjectLocation
+                Startup.Data.NameIndex.Add(MiscID(TempObject), MakePoint(DisplayLimits.CurrentX, DisplayLimits.CurrentY))
+                If TempObject.RPCRef <> -1 Then Startup.Data.RegisterRPCBit(TempObject.RPCRef)
+            Else
+                ' Update Existing Object: an old name or bit that changed is released first
+                If MiscID(GetMiscDevice) <> MiscID(TempObject) Then
+                    Startup.Data.NameIndex.Remove(MiscID(GetMiscDevice))
+                    Startup.Data.NameIndex.Add(MiscID(TempObject), MakePoint(DisplayLimits.CurrentX, DisplayLimits.CurrentY))
+                End If
+                If GetMiscDevice.RPCRef <> TempObject.RPCRef Then
+                    If GetMiscDevice.RPCRef <> -1 Then Startup.Data.DeRegisterRPCBit(GetMiscDevice.RPCRef)
+                    If TempObject.RPCRef <> -1 Then Startup.Data.RegisterRPCBit(TempObject.RPCRef)
+                End If
+                GetMiscDevice.UpdateDetails(MiscID(TempObject), TempObject.TypeCode, TempObject.RPCRef)
+            End If
+            Startup.Data.DisplayDataErrors()
+            UpdateTile = True
+            Me.Hide()
+        End If
+
+    End Sub
+
+    Public Sub DeleteObject()
+
+        If ObjectLocation <> -1 Then
+            Startup.Data.NameIndex.Remove(MiscID(GetMiscDevice))
+            If GetMiscDevice.RPCRef <> -1 Then Startup.Data.DeRegisterRPCBit(GetMiscDevice.RPCRef)
+            Startup.Data.Devices(ObjectType).RemoveAt(ObjectLocation)
+            Startup.Data.DeviceIndex(DisplayLimits.CurrentX, DisplayLimits.CurrentY, 0) = -1
+            Startup.Data.RemoveFromIndex(ObjectType, ObjectLocation)
+            Startup.Data.DisplayDataErrors()
+            UpdateTile = True
+            Me.Hide()
+        Else
+            MessageBox.Show("No Object Selected - Can not Delete", mrcc)
+        End If
+
+    End Sub
+
+    Public Sub UpdateForm()
+
+        XPos.Text = CStr(DisplayLimits.CurrentX)
+        YPos.Text = CStr(DisplayLimits.CurrentY)
+        If Startup.Data.GetDeviceType(DisplayLimits.CurrentX, DisplayLimits.CurrentY) = -1 Then
+            ObjectLocation = -1
+        Else
+            ObjectLocation = Startup.Data.GetDeviceLocation(DisplayLimits.CurrentX, DisplayLimits.CurrentY)
+            TempObject.UpdateDetails(MiscID(GetMiscDevice), GetMiscDevice.TypeCode, GetMiscDevice.RPCRef)
+            formlock = True
+            ID.Text = MiscID(TempObject)
+            TypeButtons()(TempObject.TypeCode).Checked = True
+            RPCBitRef1.Text = CStr(TempObject.RPCRef)
+            formlock = False
+        End If
+
+    End Sub
+
+    Private Sub TypeChanged(ByVal sender As System.Object)
+
+        If Not formlock And CType(sender, RadioButton).Checked Then
+            TempObject.UpdateDetails(MiscID(TempObject), Array.IndexOf(TypeButtons(), sender), TempObject.RPCRef)
+        End If
+
+    End Sub
+
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton7_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton8_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton10_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
+    Private Sub RadioButton11_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        TypeChanged(sender)
+    End Sub
+
     Private Sub DeleteButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
 
         DeleteObject()

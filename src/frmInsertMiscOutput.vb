@@ -29,6 +29,167 @@ Public Class frmInsertMiscOutput
         Return Startup.Data.GetDevice(CurrentX, CurrentY)
     End Function
 
+    ''' <summary>
+    ''' Copies Source's details into Target with the given type code, AND flag and the five line
+    ''' device types; Source and Target may be the same device.
+    ''' </summary>
+    Private Sub CopyDetails(ByVal Source As MiscOutput, ByVal Target As MiscOutput, ByVal TypeCode As Integer, ByVal AndTF As Boolean, ByVal Types() As Integer)
+        With Source
+            Target.UpdateDetails(CType(Source, IMisc).ID, TypeCode, .RPCRef, AndTF, _
+                .ILActiveChks1, Types(0), .ILDeviceIDs1, .ILConditions1, .ILActiveChks2, Types(1), .ILDeviceIDs2, .ILConditions2, _
+                .ILActiveChks3, Types(2), .ILDeviceIDs3, .ILConditions3, .ILActiveChks4, Types(3), .ILDeviceIDs4, .ILConditions4, _
+                .ILActiveChks5, Types(4), .ILDeviceIDs5, .ILConditions5)
+        End With
+    End Sub
+
+    Private Function LineTypes(ByVal Misc As MiscOutput) As Integer()
+        Return New Integer() {Misc.ILDeviceTypes1, Misc.ILDeviceTypes2, Misc.ILDeviceTypes3, Misc.ILDeviceTypes4, Misc.ILDeviceTypes5}
+    End Function
+
+    ''' <summary>
+    ''' The symbol buttons in type code order: LED codes 0 to 3, Hidden 4.
+    ''' </summary>
+    Private Function SymbolButtons() As RadioButton()
+        Return New RadioButton() {GreyLEDButton, GreenLEDButton, RedLEDButton, YellowLEDButton, HiddenButton}
+    End Function
+
+    Private Sub CreateUpdateButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If TempObject.Validate() Then
+            Dim MiscID As String = CType(TempObject, IMisc).ID
+            If ObjectLocation = -1 Then
+                ' Create New Object
+                Dim NewMisc As New MiscOutput(CurrentX, CurrentY, "", 0, -1, True, False, -1, "", "", False, -1, "", "", False, -1, "", "", False, -1, "", "", False, -1, "", "")
+                CopyDetails(TempObject, NewMisc, TempObject.TypeCode, TempObject.ILAndTF, LineTypes(TempObject))
+                ObjectLocation = CInt(Startup.Data.Devices(ObjectType).Add(NewMisc))
+                Startup.Data.DeviceIndex(CurrentX, CurrentY, 0) = ObjectType
+                Startup.Data.DeviceIndex(CurrentX, CurrentY, 1) = ObjectLocation
+                Startup.Data.NameIndex.Add(MiscID, MakePoint(CurrentX, CurrentY))
+                If TempObject.RPCRef <> -1 Then Startup.Data.RegisterRPCBit(TempObject.RPCRef)
+            Else
+                ' Update Existing Object: an old name or bit that changed is released first
+                If CType(GetMiscDevice, IMisc).ID <> MiscID Then
+                    Startup.Data.NameIndex.Remove(CType(GetMiscDevice, IMisc).ID)
+                    Startup.Data.NameIndex.Add(MiscID, MakePoint(CurrentX, CurrentY))
+                End If
+                If GetMiscDevice.RPCRef <> TempObject.RPCRef Then
+                    If GetMiscDevice.RPCRef <> -1 Then Startup.Data.DeRegisterRPCBit(GetMiscDevice.RPCRef)
+                    If TempObject.RPCRef <> -1 Then Startup.Data.RegisterRPCBit(TempObject.RPCRef)
+                End If
+                CopyDetails(TempObject, GetMiscDevice, TempObject.TypeCode, TempObject.ILAndTF, LineTypes(TempObject))
+            End If
+            Startup.Data.DisplayDataErrors()
+            UpdateTile = True
+            Me.Hide()
+        End If
+    End Sub
+
+    Public Sub DeleteObject()
+        If ObjectLocation <> -1 Then
+            Startup.Data.NameIndex.Remove(CType(GetMiscDevice, IMisc).ID)
+            If GetMiscDevice.RPCRef <> -1 Then Startup.Data.DeRegisterRPCBit(GetMiscDevice.RPCRef)
+            Startup.Data.Devices(ObjectType).RemoveAt(ObjectLocation)
+            Startup.Data.DeviceIndex(CurrentX, CurrentY, 0) = -1
+            Startup.Data.RemoveFromIndex(ObjectType, ObjectLocation)
+            Startup.Data.DisplayDataErrors()
+            UpdateTile = True
+            Me.Hide()
+        Else
+            MessageBox.Show("No Object Selected - Can not Delete", mrcc)
+        End If
+    End Sub
+
+    Public Sub UpdateForm()
+        XPos.Text = CStr(CurrentX)
+        YPos.Text = CStr(CurrentY)
+        If Startup.Data.GetDeviceType(CurrentX, CurrentY) = -1 Then
+            ObjectLocation = -1
+        Else
+            ObjectLocation = Startup.Data.GetDeviceLocation(CurrentX, CurrentY)
+            CopyDetails(GetMiscDevice, TempObject, GetMiscDevice.TypeCode, GetMiscDevice.ILAndTF, LineTypes(GetMiscDevice))
+            formlock = True
+            ID.Text = CType(TempObject, IMisc).ID
+            RPCBitRef1.Text = CStr(TempObject.RPCRef)
+            SymbolButtons()(TempObject.TypeCode).Checked = True
+            AndButton.Checked = TempObject.ILAndTF
+            OrButton.Checked = Not TempObject.ILAndTF
+            ShowLine(Line1ActiveChk, Line1DeviceType, Line1DeviceID, Line1Condition, TempObject.ILActiveChks1, TempObject.ILDeviceTypes1, TempObject.ILDeviceIDs1, TempObject.ILConditions1)
+            ShowLine(Line2ActiveChk, Line2DeviceType, Line2DeviceID, Line2Condition, TempObject.ILActiveChks2, TempObject.ILDeviceTypes2, TempObject.ILDeviceIDs2, TempObject.ILConditions2)
+            ShowLine(Line3ActiveChk, Line3DeviceType, Line3DeviceID, Line3Condition, TempObject.ILActiveChks3, TempObject.ILDeviceTypes3, TempObject.ILDeviceIDs3, TempObject.ILConditions3)
+            ShowLine(Line4ActiveChk, Line4DeviceType, Line4DeviceID, Line4Condition, TempObject.ILActiveChks4, TempObject.ILDeviceTypes4, TempObject.ILDeviceIDs4, TempObject.ILConditions4)
+            ShowLine(Line5ActiveChk, Line5DeviceType, Line5DeviceID, Line5Condition, TempObject.ILActiveChks5, TempObject.ILDeviceTypes5, TempObject.ILDeviceIDs5, TempObject.ILConditions5)
+            formlock = False
+        End If
+    End Sub
+
+    Private Sub ShowLine(ByVal Active As CheckBox, ByVal TypeList As ComboBox, ByVal DeviceID As TextBox, ByVal Condition As ComboBox, _
+      ByVal ActiveTF As Boolean, ByVal TypeCode As Integer, ByVal ID As String, ByVal Cond As String)
+        Dim Index As Integer
+        Active.Checked = ActiveTF
+        For Index = 0 To TypeList.Items.Count - 1
+            If CalcSelectedIndex(Index) = TypeCode Then TypeList.SelectedIndex = Index
+        Next
+        DeviceID.Text = ID
+        Condition.SelectedIndex = Condition.Items.IndexOf(Cond)
+    End Sub
+
+    Private Sub LineTypeChanged(ByVal Line As Integer, ByVal TypeList As ComboBox)
+        If Not formlock Then
+            Dim Types() As Integer = LineTypes(TempObject)
+            Types(Line - 1) = CalcSelectedIndex(TypeList.SelectedIndex)
+            CopyDetails(TempObject, TempObject, TempObject.TypeCode, TempObject.ILAndTF, Types)
+        End If
+    End Sub
+
+    Private Sub Line1DeviceType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        LineTypeChanged(1, Line1DeviceType)
+    End Sub
+
+    Private Sub Line2DeviceType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        LineTypeChanged(2, Line2DeviceType)
+    End Sub
+
+    Private Sub Line3DeviceType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        LineTypeChanged(3, Line3DeviceType)
+    End Sub
+
+    Private Sub Line4DeviceType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        LineTypeChanged(4, Line4DeviceType)
+    End Sub
+
+    Private Sub Line5DeviceType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        LineTypeChanged(5, Line5DeviceType)
+    End Sub
+
+    Private Sub AndButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Not formlock Then CopyDetails(TempObject, TempObject, TempObject.TypeCode, AndButton.Checked, LineTypes(TempObject))
+    End Sub
+
+    Private Sub SymbolChanged(ByVal sender As System.Object)
+        If Not formlock And CType(sender, RadioButton).Checked Then
+            CopyDetails(TempObject, TempObject, Array.IndexOf(SymbolButtons(), sender), TempObject.ILAndTF, LineTypes(TempObject))
+        End If
+    End Sub
+
+    Private Sub GreyLEDButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SymbolChanged(sender)
+    End Sub
+
+    Private Sub GreenLEDButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SymbolChanged(sender)
+    End Sub
+
+    Private Sub RedLEDButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SymbolChanged(sender)
+    End Sub
+
+    Private Sub YellowLEDButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SymbolChanged(sender)
+    End Sub
+
+    Private Sub HiddenButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SymbolChanged(sender)
+    End Sub
+
     Private Sub DeleteButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
         DeleteObject()
     End Sub
@@ -67,7 +228,7 @@ Public Class frmInsertMiscOutput
             ' The type code, AND/OR flag and the five device types are passed back unchanged from
             ' TempObject; only IDs, active flags, conditions and the address come from the
             ' controls here.
-            TempObject.UpdateDetails(ID.Text, TempObject.TypeCode, CInt(Ref), TempObject.ILAndTF, Line1ActiveChk.Checked, TempObject.ILDeviceTypes1, Line1DeviceID.Text, Line1Condition.GetItemText(Line1Condition.SelectedItem), Line2ActiveChk.Checked, TempObject.ILDeviceTypes2, Line2DeviceID.Text, Line2Condition.GetItemText(Line2Condition.SelectedItem), Line3ActiveChk.Checked, TempObject.ILDeviceTypes3, Line3DeviceID.Text, Line3Condition.GetItemText(Line3Condition.SelectedItem), Line4ActiveChk.Checked, TempObject.ILDeviceTypes4, Line4DeviceID.Text, Line4Condition.GetItemText(Line4Condition.SelectedItem), Line5ActiveChk.Checked, TempObject.ILDeviceTypes5, Line5DeviceID.Text, Line5Condition.GetItemText(Line5Condition.SelectedItem))
+            TempObject.UpdateDetails(ID.Text, TempObject.TypeCode, CInt(Ref), TempObject.ILAndTF, Line1ActiveChk.Checked, TempObject.ILDeviceTypes1, Line1DeviceID.Text, Line1Condition.Text, Line2ActiveChk.Checked, TempObject.ILDeviceTypes2, Line2DeviceID.Text, Line2Condition.Text, Line3ActiveChk.Checked, TempObject.ILDeviceTypes3, Line3DeviceID.Text, Line3Condition.Text, Line4ActiveChk.Checked, TempObject.ILDeviceTypes4, Line4DeviceID.Text, Line4Condition.Text, Line5ActiveChk.Checked, TempObject.ILDeviceTypes5, Line5DeviceID.Text, Line5Condition.Text)
         End If
     End Sub
 

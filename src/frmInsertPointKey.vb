@@ -1,4 +1,4 @@
-Partial Class frmInsertPointKey
+Partial Public Class frmInsertPointKey
 
     Public Sub New()
         MyBase.New()
