@@ -34,7 +34,7 @@ Public Class ComPortSelect
     End Sub
 
     Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
         bGo = False
     End Sub
 
@@ -54,7 +54,7 @@ Public Class ComPortSelect
             Exit Sub
         End If
         'All checks passed - hide form and complete initialisation on main screen....
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
         bGo = True
     End Sub
 

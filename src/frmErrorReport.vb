@@ -12,6 +12,6 @@ Public Class frmErrorReport
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
         ' Hides rather than disposing, so the same instance can be reused.
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 End Class

@@ -239,7 +239,7 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
             Startup.DataChangedFlag = True
             ' The form is hidden, not closed, so the instance can be reused. If validation fails
             ' it stays open.
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
 
     End Sub

@@ -94,7 +94,7 @@ Public Class frmILRequestList
 
         ' Hiding rather than closing keeps this form and its request dialog for reuse.
         Startup.Data.DisplayDataErrors()
-        Hide()
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 

@@ -96,7 +96,7 @@ Public Class frmILRouteList
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
 
         Startup.Data.DisplayDataErrors()
-        Hide()
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 

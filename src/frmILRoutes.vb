@@ -219,7 +219,7 @@ Public Class frmILRoutes
             DataChangedFlag = True
             ' Hidden rather than closed so the same form instance can be loaded again by
             ' UpdateData.
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 

@@ -87,7 +87,7 @@ Public Class frmILSignal
     Private Sub OKButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OKButton.Click
         DataChangedFlag = True
         ' The caller reads the public fields after the form is hidden.
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub fILMisc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles fILMiscTrue.TextChanged, fILMiscFalse.TextChanged

@@ -106,7 +106,7 @@ Public Class frmInsert2AspSignal
             UpdateTile = True
             ' Hidden rather than closed, so the form and TempObject keep their state for the next
             ' UpdateForm.
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
@@ -116,7 +116,7 @@ Public Class frmInsert2AspSignal
 
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelBut.Click
         UpdateTile = False
-        Me.Hide()           'Hide this form without updating the symbol or updating the object
+        Me.DialogResult = DialogResult.Cancel           'Hide this form without updating the symbol or updating the object
     End Sub
 
     Public Sub DeleteObject()
@@ -146,7 +146,7 @@ Public Class frmInsert2AspSignal
             'Force a Redraw of the Symbol for this object
             Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show("No Object Selected - Can not Delete", mrcc)
         End If

@@ -82,7 +82,7 @@ Public Class frmInsert3AspSignal
             End If
             Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If 'TempObject.valid
     End Sub
 
@@ -94,7 +94,7 @@ Public Class frmInsert3AspSignal
     Private Sub CancelButton_Click(ByVal sender As System.Object, _
          ByVal e As System.EventArgs) Handles CancelBut.Click
         UpdateTile = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>
@@ -118,7 +118,7 @@ Public Class frmInsert3AspSignal
             Data.RemoveFromIndex(ObjectType, ObjectLocation)
             Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show("No Object Selected - Can not Delete", mrcc)
         End If

@@ -88,7 +88,7 @@ Public Class frmInsert4AspSignal
             UpdateTile = True
             ' The form is hidden rather than closed so it can be reused. UpdateTile tells the
             ' caller to redraw the cell.
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
@@ -101,7 +101,7 @@ Public Class frmInsert4AspSignal
     Private Sub CancelButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CancelBut.Click
         ' Edits held in TempObject are discarded by not being written back.
         UpdateTile = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
 #End Region
@@ -131,7 +131,7 @@ Public Class frmInsert4AspSignal
             Startup.Data.RemoveFromIndex(ObjectType, ObjectLocation)
             Startup.Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show("No Object Selected - Can not Delete", mrcc)
         End If

@@ -51,7 +51,7 @@ Public Class frmInsertIsolatedExit
 
             UpdateTile = True
             ' Hidden rather than closed so the caller can read UpdateTile afterwards.
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
@@ -61,7 +61,7 @@ Public Class frmInsertIsolatedExit
 
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelBut.Click
         UpdateTile = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Public Sub DeleteObject()
@@ -74,7 +74,7 @@ Public Class frmInsertIsolatedExit
             Data.RemoveFromIndex(ObjectType, ObjectLocation)
             Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show("No Object Selected - Can not Delete", mrcc)
         End If

@@ -85,7 +85,7 @@ Partial Public Class frmInsertMisc
             End If
             Startup.Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
 
     End Sub
@@ -100,7 +100,7 @@ Partial Public Class frmInsertMisc
             Startup.Data.RemoveFromIndex(ObjectType, ObjectLocation)
             Startup.Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show("No Object Selected - Can not Delete", mrcc)
         End If
@@ -186,7 +186,7 @@ Partial Public Class frmInsertMisc
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelBut.Click
 
         UpdateTile = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 

@@ -79,7 +79,7 @@ Public Class frmInsertMiscOutput
             End If
             Startup.Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
@@ -92,7 +92,7 @@ Public Class frmInsertMiscOutput
             Startup.Data.RemoveFromIndex(ObjectType, ObjectLocation)
             Startup.Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show("No Object Selected - Can not Delete", mrcc)
         End If
@@ -197,7 +197,7 @@ Public Class frmInsertMiscOutput
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelBut.Click
         UpdateTile = False
         ' Hidden rather than closed, so the form and TempObject stay alive for the caller.
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub OnlyNumbers(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RPCBitRef1.KeyPress

@@ -151,7 +151,7 @@ Public Class frmInsertPoint
             End If
             Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             ' Validation failed, so the 4 is taken off again. This leaves TempObject on its base
             ' symbol and lets a second press add it only once.
@@ -173,7 +173,7 @@ Public Class frmInsertPoint
 
         ' Nothing is written back on cancel. Edits stay only in TempObject and the controls.
         UpdateTile = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 
@@ -285,7 +285,7 @@ Public Class frmInsertPoint
                 Data.RemoveFromIndex(ObjectType, ObjectLocation)
                 Data.DisplayDataErrors()
                 UpdateTile = True
-                Me.Hide()
+                Me.DialogResult = DialogResult.OK
             Else
                 MessageBox.Show("Can Not Delete while Track Elements still reference this Point", mrcc)
             End If

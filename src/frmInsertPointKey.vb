@@ -51,7 +51,7 @@ Partial Public Class frmInsertPointKey
             UpdateTile = True
             ' Hide rather than Close keeps the form for reuse; UpdateTile tells the caller to
             ' redraw.
-            Hide()
+            Me.DialogResult = DialogResult.OK
 
         End If
 
@@ -63,7 +63,7 @@ Partial Public Class frmInsertPointKey
 
     Private Sub CancelButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CancelBut.Click
         UpdateTile = False  ' Do Not Reformat Tile
-        Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Public Sub DeleteObject()
@@ -72,7 +72,7 @@ Partial Public Class frmInsertPointKey
             Data.DeviceIndex(CurrentX, CurrentY, 0) = -1
             Data.RemoveFromIndex(ObjectType, ObjectLocation)
             UpdateTile = True
-            Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show("No Object Selected - Can not Delete", mrcc)
         End If

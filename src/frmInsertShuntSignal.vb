@@ -55,7 +55,7 @@ Public Class frmInsertShuntSignal
             Data.DisplayDataErrors()
             ' Tells the caller to redraw the tile. Cancel leaves this False.
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
     Private Sub DeleteButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
@@ -63,7 +63,7 @@ Public Class frmInsertShuntSignal
     End Sub
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelBut.Click
         UpdateTile = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
     Public Sub DeleteObject()
         ' ObjectLocation is -1 when the tile held no device at the last UpdateForm.
@@ -83,7 +83,7 @@ Public Class frmInsertShuntSignal
             Data.RemoveFromIndex(ObjectType, ObjectLocation)
             Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Else
             MessageBox.Show("No Object Selected - Can not Delete", Startup.mrcc)
         End If

@@ -37,7 +37,7 @@ Public Class frmInsertTkSec
             End If
             Data.DisplayDataErrors()
             UpdateTile = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
     Private Sub DeleteButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
@@ -45,7 +45,7 @@ Public Class frmInsertTkSec
     End Sub
     Private Sub CancelButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CancelBut.Click
         UpdateTile = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
     Public Sub DeleteObject()
         If ObjectLocation <> -1 Then
@@ -60,7 +60,7 @@ Public Class frmInsertTkSec
                 Data.RemoveFromIndex(ObjectType, ObjectLocation)
                 Data.DisplayDataErrors()
                 UpdateTile = True
-                Me.Hide()
+                Me.DialogResult = DialogResult.OK
             Else
                 MessageBox.Show("Can Not Delete while Track Elements still reference this Track Section", mrcc)
             End If

@@ -114,7 +114,7 @@ Public Class frmInsertTrack
             ' Hide rather than Close keeps this instance, with its TempObject and ObjectLocation,
             ' for the next use.
             UpdateTile = True       ' Update Tile On Main Form
-            Me.Hide()               ' Close Editing Form
+            Me.DialogResult = DialogResult.OK               ' Close Editing Form
 
         End If
     End Sub
@@ -125,7 +125,7 @@ Public Class frmInsertTrack
 
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelBut.Click
         UpdateTile = False      ' No Need To Update Tile On Main Form
-        Me.Hide()               ' Close Editing Form
+        Me.DialogResult = DialogResult.Cancel               ' Close Editing Form
     End Sub
     '************************************************************************************************************
     '************************************************************************************************************
@@ -151,7 +151,7 @@ Public Class frmInsertTrack
             ' position here.
             Startup.Data.RemoveFromIndex(ObjectType, ObjectLocation)
             UpdateTile = True                                                                                   ' Redraw Tile On Main Form
-            Me.Hide()                                                                                           ' Close Editing Form
+            Me.DialogResult = DialogResult.OK                                                                                           ' Close Editing Form
         Else                                                                                                    ' No Conflicting Object Exists - STOP
             MessageBox.Show("No Object Selected - Can not Delete", Startup.mrcc)
         End If

@@ -68,13 +68,13 @@ Public Class frmRPCConfiguration
                 MaxRPCBytes = Output
             End If
             frmComplete = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             MessageBox.Show("You must enter whole numbers only", mrcc, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
     Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 End Class
