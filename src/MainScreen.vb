@@ -1360,6 +1360,7 @@ Public Class MainScreen
                 End If
             End If
 
+            fn = file                   ' Later saves and the retry message use the file written
             SaveAsText(file)
 
             'If save failed - ask the user if they want to try to save again..

@@ -11,7 +11,15 @@ Public Class ProgramFixture
     Implements IDisposable
 
     Public Sub New()
-        UI.StartProgram("*SKIPFILEOPEN*")
+        Me.New("*SKIPFILEOPEN*")
+    End Sub
+
+    ''' <summary>
+    ''' Starts the program on a layout file, as its command line argument does.
+    ''' </summary>
+    Public Sub New(ByVal FileName As String)
+        UI.StartProgram(FileName)
+        Settle()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -43,19 +51,16 @@ Public Module UI
             WindowThread.Start()
             Ready.WaitOne()
         End If
-        Dim Shown As Boolean = False
-        Host.BeginInvoke(Sub()
-                      Startup.Data = New LayoutData
-                      Mode = 0
-                      ModeChangeFlag = False
-                      DataChangedFlag = False
-                      fn = FileName
-                      GUI = New MainScreen
-                      GUI.Initialise()
-                      GUI.Show()
-                      Shown = True
-                  End Sub)
-        Wait(Function() Shown, "the main window")
+        StartOn(Host, Sub()
+                          Startup.Data = New LayoutData
+                          Mode = 0
+                          ModeChangeFlag = False
+                          DataChangedFlag = False
+                          fn = FileName
+                          GUI = New MainScreen
+                          GUI.Initialise()
+                          GUI.Show()
+                      End Sub)
     End Sub
 
     Private Sub WindowLoop()
@@ -97,10 +102,11 @@ Public Module UI
     ''' </summary>
     Public Sub Click(ByVal Item As MenuItem)
         Dim Popup As MethodInfo = GetType(MenuItem).GetMethod("OnPopup", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Settle()
-        If TypeOf Item.Parent Is MenuItem Then Run(Sub() Popup.Invoke(Item.Parent, New Object() {EventArgs.Empty}))
+        Dim Owner As Form = Item.GetMainMenu().GetForm()
+        If Owner Is GUI Then Settle()
+        If TypeOf Item.Parent Is MenuItem Then Owner.Invoke(Sub() Popup.Invoke(Item.Parent, New Object() {EventArgs.Empty}))
         If Not Item.Enabled Then Throw New InvalidOperationException("Menu item " & Item.Text & " is disabled")
-        Start(Sub() Item.PerformClick())
+        If Owner Is GUI Then Start(Sub() Item.PerformClick()) Else StartOn(Owner, Sub() Item.PerformClick())
     End Sub
 
     ''' <summary>
@@ -124,9 +130,13 @@ Public Module UI
     ''' Waits until every click started so far has been handled to its end.
     ''' </summary>
     Public Sub Settle()
-        Wait(Function() Started.All(Function(r) r.IsCompleted), "the program to finish what it was doing")
+        Wait(AddressOf Idle, "the program to finish what it was doing")
         Started.Clear()
     End Sub
+
+    Public Function Idle() As Boolean
+        Return Started.All(Function(r) r.IsCompleted)
+    End Function
 
     Private Sub StartOn(ByVal Owner As Control, ByVal Action As Action)
         Dim Before As Integer = Dialogs().Count
@@ -227,6 +237,21 @@ Public Module UI
         Dim OK As Button = AllControls(Box).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK")
         StartOn(Box, Sub() Input.Text = Text)
         Click(OK)
+    End Sub
+
+    ''' <summary>
+    ''' Types a file's path into an open or save dialog and presses Open or Save.
+    ''' </summary>
+    Public Sub ChooseFile(ByVal FileName As String)
+        Dim Box As Form = Nothing
+        Wait(Function()
+                 Box = Dialogs().LastOrDefault(Function(f) AllControls(f).Any(Function(c) c.GetType().Name = "MWFFileView"))
+                 Return Box IsNot Nothing
+             End Function, "a file dialog")
+        Dim Name As ComboBox = AllControls(Box).OfType(Of ComboBox).First(Function(c) c.Text = "" AndAlso c.GetType() Is GetType(ComboBox))
+        Dim Accept As Button = AllControls(Box).OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save")
+        StartOn(Box, Sub() Name.Text = FileName)
+        Click(Accept)
     End Sub
 
     Private Function AllControls(ByVal Parent As Control) As List(Of Control)

@@ -1,0 +1,56 @@
+''' <summary>
+''' What a designer does with the program's dialogs: insert or change a device at a tile, and see
+''' the dialog through to its end.
+''' </summary>
+Public Module Design
+
+    ''' <summary>
+    ''' Selects the tile, opens the menu item's dialog, fills it and presses Create / Update.
+    ''' Returns what the program showed until it was done (see Finish).
+    ''' </summary>
+    Public Function Insert(Of T As Form)(ByVal Item As MenuItem, ByVal x As Integer, ByVal y As Integer, ByVal Fill As Action(Of T)) As List(Of String)
+        ClickTile(x, y)
+        Return Change(Item, Fill)
+    End Function
+
+    ''' <summary>
+    ''' Opens the menu item's dialog for the selected tile, fills it and presses Create / Update.
+    ''' </summary>
+    Public Function Change(Of T As Form)(ByVal Item As MenuItem, ByVal Fill As Action(Of T)) As List(Of String)
+        Click(Item)
+        Dim Form As T = Dialog(Of T)()
+        Run(Sub() Fill(Form))
+        Click(Button(Form, "CreateUpdateButton"))
+        Return Finish()
+    End Function
+
+    Public Function Button(ByVal Form As Form, ByVal Name As String) As Button
+        Return CType(Form.Controls.Find(Name, True)(0), Button)
+    End Function
+
+    ''' <summary>
+    ''' Closes the error reports and answers the message boxes the program shows until it has
+    ''' finished, or until a dialog waits for the user again; returns their texts.
+    ''' </summary>
+    Public Function Finish() As List(Of String)
+        Dim Texts As New List(Of String)
+        Do
+            Dim Shown As Form = Nothing
+            Wait(Function()
+                     Shown = Dialogs().LastOrDefault()
+                     Return Shown IsNot Nothing OrElse Idle()
+                 End Function, "the program to finish")
+            If Shown Is Nothing Then Exit Do
+            If TypeOf Shown Is frmErrorReport Then
+                Texts.Add(CType(Shown, frmErrorReport).ErrorBox.Text)
+                Close(Shown)
+            ElseIf Shown.GetType().Name = "MessageBoxForm" Then
+                Texts.Add(Answer())
+            Else
+                Exit Do
+            End If
+        Loop
+        Return Texts
+    End Function
+
+End Module
