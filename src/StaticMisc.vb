@@ -313,16 +313,16 @@ Public Class StaticMisc
     End Property
 
     ''' <summary>
-    ''' Relay inputs are active low, so a reading of 1 means off and State becomes False. Only
-    ''' the field is written, so the symbol does not change here.
+    ''' Relay inputs are active low, so a reading of 1 means off and State becomes False. The
+    ''' state goes through IMisc_State, so the symbol follows it.
     ''' </summary>
     Public Sub Update() Implements DisplayLimits.IMisc.Update
         'Called by ClockTick, and updates the state of the Event if appropriate
         If (Me.Type = "Hidden" Or Me.Type = "LED") AndAlso Me.RPCBit <> -1 Then 'Only Specify Hidden Misc or LED Inputs
             If Startup.HW.ReadBit(Me.RPCBit) = 1 Then 'Switched OFF (RPC's have inverted logic)
-                State = False
+                IMisc_State = False
             Else
-                State = True
+                IMisc_State = True
             End If
         End If
     End Sub
@@ -359,12 +359,12 @@ Public Class StaticMisc
                 SigID = Microsoft.VisualBasic.Left(ID, Len(ID) - Len(" Auto")) 'Get the Signal ID
                 If Startup.Data.IsRouteSetFromSig(SigID) Then
                     'Route has been set
-                    State = True 'Turn the Button ON
+                    IMisc_State = True 'Turn the Button ON
                 Else
                     Message = "Unable to Set " & ID & " : Route must be set first"
                 End If
             Case Else
-                State = True 'Turn the Button ON
+                IMisc_State = True 'Turn the Button ON
         End Select
         Return Message
     End Function
@@ -376,7 +376,7 @@ Public Class StaticMisc
                 ' Reverses the simulated input from SetMisc (True reads as off).
                 If Startup.Mode = 1 And RPCBit <> -1 Then Startup.HW.SimulateInput(Me.RPCBit, True)
             Case Else
-                State = False 'Set the Button to OFF
+                IMisc_State = False 'Set the Button to OFF
         End Select
     End Sub
 

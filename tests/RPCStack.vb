@@ -44,7 +44,8 @@ Public Class RPCStack
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Not Stack.HasExited Then Stack.Kill()
+        Send("quit")
+        If Not Stack.WaitForExit(5000) Then Stack.Kill()
         Stack.WaitForExit()
     End Sub
 

@@ -36,6 +36,7 @@ Public Module UI
     Private Started As New List(Of IAsyncResult)
     Private Host As Control
     Private Failure As Exception
+    Public Caption As String                            ' The title of the message last answered
     Private Const Patience As Integer = 20000
 
     ''' <summary>
@@ -197,6 +198,7 @@ Public Module UI
     Public Function Answer(Optional ByVal Reply As DialogResult = DialogResult.OK) As String
         Dim Box As Form = MessageForm()
         Dim Text As String = MessageText(Box)
+        Caption = Box.Text
         Close(Box, Reply)
         Return Text
     End Function

@@ -45,7 +45,7 @@ Module RPCStack
         ' Holding the slave open keeps the master readable while the driver is disconnected.
         Dim SlaveHold As Integer = open(Slave, O_RDWR Or O_NOCTTY)
         Diagnostics.Process.Start("stty", "-F " & Slave & " raw -echo").WaitForExit()
-        If IO.File.Exists(LinkPath) OrElse IO.Directory.Exists(LinkPath) Then IO.File.Delete(LinkPath)
+        IO.File.Delete(LinkPath)
         If symlink(Slave, LinkPath) <> 0 Then
             Console.WriteLine("Unable to link " & LinkPath)
             Environment.Exit(1)
