@@ -75,7 +75,7 @@ Public Class ClientConnection
         Dim inrequest As InMessEvArgs
         Try
             Do
-                If Not ModeChangeFlag Then theReply = reader.ReadString()
+                If Not ModeChangeFlag Then theReply = reader.ReadString() Else theReply = ""
                 If theReply <> "" Then
                     Console.WriteLine(Now.ToLongTimeString & " " & UserID & " > Server : " & theReply)
                     inrequest = New InMessEvArgs(theReply, ClientIP)
@@ -94,7 +94,7 @@ Public Class ClientConnection
             Try
                 writer.Write(message)
             Catch
-                GUI.DisconnectUser(UserID, True)
+                GUI.DisconnectUser(UserID, IP)
             End Try
         End If
         Console.WriteLine(Now.ToLongTimeString() + " Server>" + UserID + " : " + message)

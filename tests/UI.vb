@@ -78,8 +78,13 @@ Public Module UI
     ''' </summary>
     Public Sub ExitProgram()
         If GUI Is Nothing OrElse GUI.IsDisposed Then Return
+        AnswerAll(500)                                  ' Feedback that came late
         CloseDialogs()
         Settle()
+        If GUI.Srv.isRunning Then
+            Click(GUI.MultiUserMenu_StopServer)
+            Finish()
+        End If
         If Mode <> 0 Then Click(GUI.ModeMenu_Design)
         DataChangedFlag = False
         Click(GUI.FileMenu_Exit)
