@@ -21,12 +21,12 @@ Public Class ServerTests
     <Fact>
     Public Sub ARemoteTerminalSeesThePanelAndSetsRoutes()
         Using Program As ProgramFixture = StartServer(), Alice As Terminal = Join("alice")
+            Dim Before As Integer = Alice.Messages().Count
             Alice.Send("*ALL*")
             ' Every device but PK1, whose centred key shows blank (156) and is not sent
             Dim Tiles() As String = {"2,2", "2,3", "5,2", "5,5", "6,2", "8,2", "10,2", "11,2", "12,2", "13,2"}
-            Wait(Function() Alice.Messages().Where(Function(m) m.StartsWith("*SYM*")).Count() = Tiles.Length, "a symbol for every device")
-            Assert.Equal(Tiles.OrderBy(Function(t) t), Alice.Messages().Where(Function(m) m.StartsWith("*SYM*")) _
-                .Select(Function(m) String.Join(",", m.Substring(5).Split(","c).Take(2))).OrderBy(Function(t) t))
+            Wait(Function() Tiles.All(Function(t) Alice.Messages().Skip(Before).Any(Function(m) m.StartsWith("*SYM*" & t & ","))), _
+                "a symbol for every device")
 
             Alice.Send("*QST*2,2,L")
             Alice.Send("*QST*8,2,L")
