@@ -152,12 +152,11 @@ Public Class frmInsertPoint
             Data.DisplayDataErrors()
             UpdateTile = True
             Me.DialogResult = DialogResult.OK
-        Else
-            ' Validation failed, so the 4 is taken off again. This leaves TempObject on its base
-            ' symbol and lets a second press add it only once.
-            If TempObject.NRInvert = True Then
-                TempObject.UpdateSymbol(TempObject.Symbol - 4)
-            End If
+        End If
+        ' Stored or not, the 4 is taken off again. This leaves TempObject on its base symbol, so
+        ' a second press, or the next point inserted, adds it only once.
+        If TempObject.NRInvert = True Then
+            TempObject.UpdateSymbol(TempObject.Symbol - 4)
         End If
     End Sub
 

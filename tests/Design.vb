@@ -5,27 +5,54 @@
 Public Module Design
 
     ''' <summary>
-    ''' Selects the tile, opens the menu item's dialog, fills it and presses Create / Update.
-    ''' Returns what the program showed until it was done (see Finish).
+    ''' Selects the tile and opens the menu item's dialog for it.
     ''' </summary>
-    Public Function Insert(Of T As Form)(ByVal Item As MenuItem, ByVal x As Integer, ByVal y As Integer, ByVal Fill As Action(Of T)) As List(Of String)
+    Public Function Open(Of T As Form)(ByVal Item As MenuItem, ByVal x As Integer, ByVal y As Integer) As T
         ClickTile(x, y)
-        Return Change(Item, Fill)
+        Click(Item)
+        Return Dialog(Of T)()
     End Function
 
     ''' <summary>
-    ''' Opens the menu item's dialog for the selected tile, fills it and presses Create / Update.
+    ''' Presses Create / Update and returns what the program showed until it was done.
     ''' </summary>
-    Public Function Change(Of T As Form)(ByVal Item As MenuItem, ByVal Fill As Action(Of T)) As List(Of String)
-        Click(Item)
+    Public Function Create(ByVal Form As Form) As List(Of String)
+        Click(Button(Form, "CreateUpdateButton"))
+        Return Finish()
+    End Function
+
+    ''' <summary>
+    ''' Selects the tile, opens the menu item's dialog, fills it and presses Create / Update.
+    ''' </summary>
+    Public Function Insert(Of T As Form)(ByVal Item As MenuItem, ByVal x As Integer, ByVal y As Integer, ByVal Fill As Action(Of T)) As List(Of String)
+        Dim Form As T = Open(Of T)(Item, x, y)
+        Run(Sub() Fill(Form))
+        Return Create(Form)
+    End Function
+
+    ''' <summary>
+    ''' Modify > Change Data on the selected tile: checks what the dialog shows, changes it and
+    ''' presses Create / Update.
+    ''' </summary>
+    Public Function Change(Of T As Form)(ByVal Fill As Action(Of T)) As List(Of String)
+        Click(GUI.ModifyMenu_ChangeData)
         Dim Form As T = Dialog(Of T)()
         Run(Sub() Fill(Form))
-        Click(Button(Form, "CreateUpdateButton"))
+        Return Create(Form)
+    End Function
+
+    Public Function Delete(ByVal x As Integer, ByVal y As Integer) As List(Of String)
+        ClickTile(x, y)
+        Click(GUI.ModifyMenu_DeleteObject)
         Return Finish()
     End Function
 
     Public Function Button(ByVal Form As Form, ByVal Name As String) As Button
         Return CType(Form.Controls.Find(Name, True)(0), Button)
+    End Function
+
+    Public Function Box(ByVal Form As Form, ByVal Name As String) As TextBox
+        Return CType(Form.Controls.Find(Name, True)(0), TextBox)
     End Function
 
     ''' <summary>
