@@ -1434,21 +1434,24 @@ Public Class MainScreen
 
     ''' <summary>
     ''' The work runs on its own thread and is handed the id and ip through RemoveID and RemoveIP.
-    ''' This call then waits until DisUser has cleared both, so a second disconnection never
-    ''' overwrites the fields of one still in progress.
+    ''' This call then waits until DisUser has cleared both, and holds a lock meanwhile, so a
+    ''' second disconnection, from another thread too, never overwrites the fields of one still
+    ''' in progress.
     ''' </summary>
     Public Sub DisconnectUser(ByVal id As String, ByVal ip As String)
 
-        RemoveID = id
-        RemoveIP = ip
-        ' Create a new thread for disconnecting the user, prevents server locking up
-        Dim DisconnectionThread As New Thread(AddressOf DisUser)
-        DisconnectionThread.Name = "Disconnection Thread"
-        DisconnectionThread.Start()
+        SyncLock Connections
+            RemoveID = id
+            RemoveIP = ip
+            ' Create a new thread for disconnecting the user, prevents server locking up
+            Dim DisconnectionThread As New Thread(AddressOf DisUser)
+            DisconnectionThread.Name = "Disconnection Thread"
+            DisconnectionThread.Start()
 
-        Do
-        Loop Until RemoveID = "" And RemoveIP = ""
-        ' Wait for last disconnection before allowing a new one (to prevent Exceptions)
+            Do
+            Loop Until RemoveID = "" And RemoveIP = ""
+            ' Wait for last disconnection before allowing a new one (to prevent Exceptions)
+        End SyncLock
 
     End Sub
 
@@ -1635,14 +1638,12 @@ Public Class MainScreen
 
     Public Sub FeedbackReport(ByVal FeedbackText As String, ByVal user As String)
 
-        ' Feedback for the server user opens a FeedbackForm on its own thread, so the caller is
-        ' not held while it shows. Feedback for any other user goes to that client as "*MSG*"
-        ' followed by the text.
+        ' Feedback for the server user is queued to this window's thread, so the caller is not
+        ' held while it shows (Mono's windows can't be made on a thread of their own). Feedback
+        ' for any other user goes to that client as "*MSG*" followed by the text.
         If user = Server.Name Then
             Dim Feedback As New FeedbackForm(FeedbackText)
-            Dim UpdateData As New Thread(AddressOf Feedback.ShowFeedback)
-            UpdateData.Name = "Feedback Thread"
-            UpdateData.Start()
+            BeginInvoke(New MethodInvoker(AddressOf Feedback.ShowFeedback))
         Else
             TransmitClient(user, "*MSG*" & FeedbackText)
         End If

@@ -228,7 +228,12 @@ Public Module UI
 
     Public Sub Close(ByVal Window As Form, Optional ByVal Reply As DialogResult = DialogResult.Cancel)
         StartOn(Window, Sub() Window.DialogResult = Reply)
-        Wait(Function() Not Window.Visible, "a window to close")
+        Wait(Function()
+                 ' A message that came over the window meanwhile is answered first, as a user must
+                 Dim Over As Form = Dialogs().LastOrDefault(Function(f) f IsNot Window AndAlso f.Enabled AndAlso f.GetType().Name = "MessageBoxForm")
+                 If Over IsNot Nothing AndAlso Not Window.Enabled Then Over.BeginInvoke(Sub() Over.DialogResult = DialogResult.OK)
+                 Return Not Window.Visible
+             End Function, "a window to close")
     End Sub
 
     ''' <summary>
