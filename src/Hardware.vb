@@ -80,7 +80,6 @@ Public Class Hardware
         ReDim SentOutputs(Math.Max(Bytes, 0) * 8 - 1)
         For Bit = 0 To RPC_Inputs.Length - 1
             RPC_Inputs(Bit) = 1
-            SentOutputs(Bit) = -1
         Next
     End Sub
 

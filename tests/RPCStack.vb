@@ -37,12 +37,6 @@ Public Class RPCStack
                 End Function, "the stand-in to say " & Text)
     End Sub
 
-    Public Function Said(ByVal Text As String) As Boolean
-        SyncLock Lines
-            Return Lines.Any(Function(l) l.StartsWith(Text))
-        End SyncLock
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
         Send("quit")
         If Not Stack.WaitForExit(5000) Then Stack.Kill()

@@ -98,10 +98,6 @@ Public Module UI
         GUI.Invoke(Action)
     End Sub
 
-    Public Function Run(Of T)(ByVal Action As Func(Of T)) As T
-        Return CType(GUI.Invoke(Action), T)
-    End Function
-
     ''' <summary>
     ''' Opens a menu item's menu and clicks the item as a user does, once all that was started
     ''' before has ended; returns once the click has been handled or a dialog it opened waits.
@@ -175,13 +171,6 @@ Public Module UI
                  Return Found IsNot Nothing
              End Function, GetType(T).Name)
         Return Found
-    End Function
-
-    ''' <summary>
-    ''' Waits for a message box and returns its text.
-    ''' </summary>
-    Public Function Message() As String
-        Return MessageText(MessageForm())
     End Function
 
     Private Function MessageForm() As Form
