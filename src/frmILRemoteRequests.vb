@@ -45,9 +45,9 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
 
         Select Case TempRequest.WhenType
             Case 0
-                RadioRPCInput.Select()
+                RadioRPCInput.Checked = True
             Case 1
-                RadioMiscDev.Select()
+                RadioMiscDev.Checked = True
         End Select
 
         fRPCBit.Text = CStr(TempRequest.RPCBit)
@@ -56,25 +56,25 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
 
         Select Case TempRequest.WhenTF
             Case False
-                RadioFalse.Select()
+                RadioFalse.Checked = True
             Case i2
-                RadioTrue.Select()
+                RadioTrue.Checked = True
         End Select
 
         Select Case TempRequest.ActionType
             Case 0
-                RadioMouseClk.Select()
+                RadioMouseClk.Checked = True
             Case 1
-                RadioRoute.Select()
+                RadioRoute.Checked = True
             Case 2
-                RadioPoint.Select()
+                RadioPoint.Checked = True
         End Select
 
         Select Case TempRequest.ClickLR
             Case False
-                RadioRight.Select()
+                RadioRight.Checked = True
             Case i2
-                RadioLeft.Select()
+                RadioLeft.Checked = True
         End Select
 
         fX.Text = CStr(TempRequest.ClickX)
@@ -85,20 +85,20 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
 
         Select Case TempRequest.RouteSetCancel
             Case False
-                RadioCancel.Select()
+                RadioCancel.Checked = True
             Case i2
-                RadioSet.Select()
+                RadioSet.Checked = True
         End Select
 
         fPointID.Text = TempRequest.PointID
 
         Select Case TempRequest.PointNCR
             Case "N"
-                RadioN.Select()
+                RadioN.Checked = True
             Case "C"
-                RadioC.Select()
+                RadioC.Checked = True
             Case "R"
-                RadioR.Select()
+                RadioR.Checked = True
         End Select
 
 

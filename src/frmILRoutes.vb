@@ -59,9 +59,9 @@ Public Class frmILRoutes
         fAutoButton.Text = TempRoute.AButtonRef
         ' Any value other than "Clr" selects Occupied.
         If TempRoute.EarlyClrOcc = "Clr" Then
-            fClearButton.Select()
+            fClearButton.Checked = True
         Else
-            fOccupiedButton.Select()
+            fOccupiedButton.Checked = True
         End If
         fTracks.Clear()
         fTrackLists.Items.Clear()

@@ -32,9 +32,9 @@ Public Class frmILSignal
         fILMiscTrue.Text = AspectMiscTrue
         fILMiscFalse.Text = AspectMiscFalse
         If AutoSig Then
-            AutoRadio.Select()
+            AutoRadio.Checked = True
         Else
-            ControlledRadio.Select()
+            ControlledRadio.Checked = True
         End If
         formlock = False
     End Sub

@@ -180,13 +180,13 @@ Public Class frmInsert2AspSignal
                 ' Symbols 0, 6, 12 and 18 map to the four buttons. Any other value shows button 1,
                 ' and TempObject.Symbol stays unchanged because formlock is set.
                 Case 6
-                    RadioButton2.Select()
+                    RadioButton2.Checked = True
                 Case 12
-                    RadioButton3.Select()
+                    RadioButton3.Checked = True
                 Case 18
-                    RadioButton4.Select()
+                    RadioButton4.Checked = True
                 Case Else
-                    RadioButton1.Select()
+                    RadioButton1.Checked = True
             End Select
 
             'Set the Combo Box according to the default aspect

@@ -152,13 +152,13 @@ Public Class frmInsert3AspSignal
             ' RadioButton1.
             Select Case TempObject.Symbol
                 Case 6
-                    RadioButton2.Select()
+                    RadioButton2.Checked = True
                 Case 12
-                    RadioButton3.Select()
+                    RadioButton3.Checked = True
                 Case 18
-                    RadioButton4.Select()
+                    RadioButton4.Checked = True
                 Case Else
-                    RadioButton1.Select()
+                    RadioButton1.Checked = True
             End Select
             If TempObject.SigDefAspect <> 3 Then
                 DefaultAspect.SelectedIndex = TempObject.SigDefAspect

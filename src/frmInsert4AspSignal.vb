@@ -164,10 +164,10 @@ Public Class frmInsert4AspSignal
             ' Symbol codes 1, 7, 13 and 19 map to buttons 1 to 4. Any other code shows button 1
             ' without changing TempObject.Symbol, because formlock is set.
             Select Case TempObject.Symbol
-                Case 7 : RadioButton2.Select()
-                Case 13 : RadioButton3.Select()
-                Case 19 : RadioButton4.Select()
-                Case Else : RadioButton1.Select()
+                Case 7 : RadioButton2.Checked = True
+                Case 13 : RadioButton3.Checked = True
+                Case 19 : RadioButton4.Checked = True
+                Case Else : RadioButton1.Checked = True
             End Select
             ' The aspect is stored as the list index: 0 Red, 1 Yellow, 2 Double Yellow, 3 Green.
             DefaultAspect.SelectedIndex = TempObject.SigDefAspect

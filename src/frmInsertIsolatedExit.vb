@@ -101,14 +101,14 @@ Public Class frmInsertIsolatedExit
         ' Symbols 149 to 155 map to RadioButton2 to RadioButton8; any other value shows as
         ' RadioButton1.
         Select Case TempObject.Symbol
-            Case 149 : RadioButton2.Select()
-            Case 150 : RadioButton3.Select()
-            Case 151 : RadioButton4.Select()
-            Case 152 : RadioButton5.Select()
-            Case 153 : RadioButton6.Select()
-            Case 154 : RadioButton7.Select()
-            Case 155 : RadioButton8.Select()
-            Case Else : RadioButton1.Select()
+            Case 149 : RadioButton2.Checked = True
+            Case 150 : RadioButton3.Checked = True
+            Case 151 : RadioButton4.Checked = True
+            Case 152 : RadioButton5.Checked = True
+            Case 153 : RadioButton6.Checked = True
+            Case 154 : RadioButton7.Checked = True
+            Case 155 : RadioButton8.Checked = True
+            Case Else : RadioButton1.Checked = True
         End Select
 
         ' The aspect is an index into Red, Yellow, Double Yellow, Green, so it must be 0 to 3 or

@@ -228,26 +228,26 @@ Public Class frmInsertPoint
             If TempObject.NRInvert = True Then
                 TempObject.UpdateSymbol(TempObject.Symbol - 4)
             End If
-            ' The radio handlers do not check formlock. Selecting a button here fires its handler
-            ' and writes that button's base value into TempObject. Any value not listed falls to
-            ' RadioButton1 and becomes 36.
+            ' The radio handlers do not check formlock. Checking a button here that was not checked
+            ' fires its handler and writes that button's base value into TempObject. Any value not
+            ' listed falls to RadioButton1, and becomes 36 when that changes the check.
             Select Case TempObject.Symbol
                 Case 44
-                    RadioButton2.Select()
+                    RadioButton2.Checked = True
                 Case 52
-                    RadioButton3.Select()
+                    RadioButton3.Checked = True
                 Case 60
-                    RadioButton4.Select()
+                    RadioButton4.Checked = True
                 Case 68
-                    RadioButton5.Select()
+                    RadioButton5.Checked = True
                 Case 76
-                    RadioButton6.Select()
+                    RadioButton6.Checked = True
                 Case 84
-                    RadioButton7.Select()
+                    RadioButton7.Checked = True
                 Case 92
-                    RadioButton8.Select()
+                    RadioButton8.Checked = True
                 Case Else
-                    RadioButton1.Select()
+                    RadioButton1.Checked = True
             End Select
             'call set the radio buttons
             formlock = False

@@ -115,13 +115,13 @@ Public Class frmInsertShuntSignal
             ' 1, which sets 24 when the user clicks it.
             Select Case TempObject.Symbol
                 Case 27
-                    RadioButton2.Select()
+                    RadioButton2.Checked = True
                 Case 30
-                    RadioButton3.Select()
+                    RadioButton3.Checked = True
                 Case 33
-                    RadioButton4.Select()
+                    RadioButton4.Checked = True
                 Case Else
-                    RadioButton1.Select()
+                    RadioButton1.Checked = True
             End Select
             ' SigDefAspect is the list index, so 0 is Stop and 1 is Proceed.
             DefaultAspect.SelectedIndex = TempObject.SigDefAspect

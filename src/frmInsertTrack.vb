@@ -193,27 +193,27 @@ Public Class frmInsertTrack
             ' values set by the CheckedChanged handlers. Any other code selects RadioButton1.
             Select Case TempObject.Symbol                       ' Update Forms Radiobutton Selection
                 Case 103
-                    Me.RadioButton2.Select()
+                    Me.RadioButton2.Checked = True
                 Case 106
-                    Me.RadioButton3.Select()
+                    Me.RadioButton3.Checked = True
                 Case 109
-                    Me.RadioButton4.Select()
+                    Me.RadioButton4.Checked = True
                 Case 112
-                    Me.RadioButton5.Select()
+                    Me.RadioButton5.Checked = True
                 Case 115
-                    Me.RadioButton6.Select()
+                    Me.RadioButton6.Checked = True
                 Case 118
-                    Me.RadioButton7.Select()
+                    Me.RadioButton7.Checked = True
                 Case 121
-                    Me.RadioButton8.Select()
+                    Me.RadioButton8.Checked = True
                 Case 124
-                    Me.RadioButton9.Select()
+                    Me.RadioButton9.Checked = True
                 Case 127
-                    Me.RadioButton10.Select()
+                    Me.RadioButton10.Checked = True
                 Case 130
-                    Me.RadioButton11.Select()
+                    Me.RadioButton11.Checked = True
                 Case Else
-                    Me.RadioButton1.Select()
+                    Me.RadioButton1.Checked = True
             End Select
             formlock = False
         End If

@@ -109,6 +109,9 @@ Public Class DesignTests
                                           f.RadioButton5.Checked = True
                                       End Sub)
             Assert.Equal(112, Startup.Data.GetSymbolCode(30, 30))
+            ClickTile(5, 2)                                                     ' Stored 100, shown after 112
+            Change(Of frmInsertTrack)(Sub(f) Assert.True(f.RadioButton1.Checked))
+            Assert.Equal(100, Startup.Data.GetSymbolCode(5, 2))
             Delete(30, 30)
             Assert.Equal(-1, Startup.Data.GetDeviceType(30, 30))
         End Using

@@ -17,6 +17,7 @@ Public Class InterlockingTests
                     Route.fExitSig.Text = "S2"
                     Route.fTracks.Text = "T1"
                     Route.fAddTrack.PerformClick()
+                    Route.fClearButton.Checked = True
                 End Sub)
             Click(Route.OKButton)
             Assert.Equal("Error - Entry and Exit Signals must be different", Answer())
@@ -39,6 +40,18 @@ Public Class InterlockingTests
             Click(Route.OKButton)
             Finish()
             Assert.Equal({"R1"}, Startup.Data.GetRoute("R2").Conflicting.Cast(Of String)())
+
+            Run(Sub() List.RouteList.SelectedItem = "R1")                       ' Stored "Occ", shown after R2's "Clr"
+            Click(List.EditButton)
+            Route = Dialog(Of frmILRoutes)()
+            Assert.True(Route.fOccupiedButton.Checked)
+            Run(Sub()
+                    Route.fMiscFalse.Text = "x"
+                    Route.fMiscFalse.Text = ""
+                End Sub)
+            Click(Route.OKButton)
+            Finish()
+            Assert.Equal("Occ", Startup.Data.GetRoute("R1").EarlyClrOcc)
 
             Run(Sub() List.RouteList.SelectedItem = "R2")
             Click(List.DeleteButton)
@@ -68,6 +81,8 @@ Public Class InterlockingTests
                     Request.RadioPoint.Checked = True
                     Request.fPointID.Text = "P1"
                     Request.RadioR.Checked = True
+                    Request.RadioFalse.Checked = True
+                    Request.RadioCancel.Checked = True
                 End Sub)
             Click(Request.CheckButton)
             Assert.Equal("Data for Request Q2 is Valid", Answer())
@@ -86,6 +101,13 @@ Public Class InterlockingTests
             Click(Request.OKButton)
             Finish()
             Assert.Equal("Q9", Startup.Data.GetRequest("Q2").PointID)
+
+            Run(Sub() List.RequestList.SelectedItem = "Q1")                     ' Shown after Q2's other choices
+            Click(List.EditButton)
+            Request = Dialog(Of frmILRemoteRequests)()
+            Assert.Equal({True, True, True, True}, {Request.RadioRPCInput.Checked, Request.RadioTrue.Checked, Request.RadioRoute.Checked, Request.RadioSet.Checked})
+            Click(Request.OKButton)
+            Finish()
 
             Run(Sub() List.RequestList.SelectedItem = "Q2")
             Click(List.DeleteButton)
