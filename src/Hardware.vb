@@ -75,10 +75,11 @@ Public Class Hardware
 
     Private Sub SizeTables(ByVal Bytes As Integer)
         Dim Bit As Integer
-        ReDim RPC_Inputs(Math.Max(Bytes, 0) * 8 - 1)
-        ReDim RPC_Outputs(Math.Max(Bytes, 0) * 8 - 1)
-        ReDim SentOutputs(Math.Max(Bytes, 0) * 8 - 1)
-        For Bit = 0 To RPC_Inputs.Length - 1
+        Dim LastBit As Integer = Math.Max(Bytes, 0) * 8 - 1
+        ReDim RPC_Inputs(LastBit)
+        ReDim RPC_Outputs(LastBit)
+        ReDim SentOutputs(LastBit)
+        For Bit = 0 To LastBit
             RPC_Inputs(Bit) = 1
         Next
     End Sub

@@ -184,10 +184,9 @@ Public Class Request
             End If
         End If
         If RequestWhenType = MISC_DEVICE Then 'Checks for specific element errors - This specific data element is only used when WhenType = MISC_DEVICE
-            ' The trigger must resolve to a momentary controller or a state button; any other
-            ' result from CheckReference is rejected.
-            If Not ((Startup.Data.CheckReference(RequestMiscID) = DeviceType.Misc) Or _
-            (Startup.Data.CheckReference(RequestMiscID) = DeviceType.Misc)) Then
+            ' The trigger must resolve to a misc input, the one type that momentary controllers
+            ' and state buttons share; any other result from CheckReference is rejected.
+            If Startup.Data.CheckReference(RequestMiscID) <> DeviceType.Misc Then
                 ErrorMessage &= "Request " & RequestName & ": Misc. Device ID " & RequestMiscID & " is not a Valid Misc. Device" & vbCrLf
             End If
         End If
