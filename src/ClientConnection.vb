@@ -11,7 +11,6 @@ Public Class ClientConnection
     Private REP As IPEndPoint = DirectCast(connection.RemoteEndPoint, IPEndPoint)
     Private ClientIP As String = REP.Address.ToString()
     Private theReply As String = ""
-    Private WriteInUse As Boolean = False
     Private writer As BinaryWriter
     Private reader As BinaryReader
 
@@ -56,7 +55,7 @@ Public Class ClientConnection
                 If theReply <> "" Then Console.WriteLine(Now.ToLongTimeString & " " & IP & " > Server : " & theReply)
                 trycount += 1
             Loop Until theReply.StartsWith("*NEW*") = True Or trycount = 3
-            If trycount <> 3 Then
+            If theReply.StartsWith("*NEW*") Then
                 tryid = GUI.CreateUser(Mid(theReply, 6), IP)
                 If tryid <> "" Then
                     UserID = tryid  'Assign user ID to Network User Object
@@ -87,18 +86,17 @@ Public Class ClientConnection
     End Sub
 
     Public Sub Send(ByVal message As String)
-        Do : Loop While WriteInUse
-        WriteInUse = True
-        writer.Flush()
-        If connection.Connected Then
-            Try
-                writer.Write(message)
-            Catch
-                GUI.DisconnectUser(UserID, IP)
-            End Try
-        End If
-        Console.WriteLine(Now.ToLongTimeString() + " Server>" + UserID + " : " + message)
-        WriteInUse = False
+        SyncLock writer                 ' One message at a time
+            writer.Flush()
+            If connection.Connected Then
+                Try
+                    writer.Write(message)
+                Catch
+                    GUI.DisconnectUser(UserID, IP)
+                End Try
+            End If
+            Console.WriteLine(Now.ToLongTimeString() + " Server>" + UserID + " : " + message)
+        End SyncLock
     End Sub
 
     Public Sub Disconnect()

@@ -13,7 +13,7 @@ Public Class Hardware
 
     Public ReadOnly HardwareSystem As String = "RPC Hardware System"
     Public ReadOnly CommsType As String = "RS232"
-    Private Const MaxStackBytes As Integer = 64      ' One more than the largest stack the driver addresses
+    Private Const MaxStackBytes As Integer = 64      ' The largest stack the driver addresses
 
     Public RPC_Inputs() As Integer
     Public RPC_Outputs() As Integer

@@ -42,10 +42,10 @@ Partial Public Class LayoutData
 
 
     ''' <summary>
-    ''' SortedList.Item gives Nothing for an unregistered reference, and CType of Nothing to Point
-    ''' gives (0,0), so an unknown reference reads the square at (0,0).
+    ''' An unregistered reference gives Nothing.
     ''' </summary>
     Public Function GetObject(ByVal Reference As String) As Object ' Get the Device in the Specified Location. By Reference
+        If Not NameIndex.ContainsKey(Reference) Then Return Nothing
         Dim x As Integer = CType(NameIndex.Item(Reference), Point).X
         Dim y As Integer = CType(NameIndex.Item(Reference), Point).Y
         Return Me.GetDevice(x, y)

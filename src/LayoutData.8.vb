@@ -24,7 +24,7 @@ Partial Public Class LayoutData
             ' Skips the 16 characters of "MRCCC Version : ".
             Dim Version As String = Mid(DataFile(5), 17)
             Select Case Version
-                Case Version = "999.9x"
+                Case "999.9x"
                 Case Else
                     ' Get the RPC configuration
                     MaxRPCBytes = ToInt(Mid(DataFile(7), 17))

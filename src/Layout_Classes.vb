@@ -695,10 +695,10 @@ Public Class PlainTrack
                             ChangeSymbol(Symbol - 1)
                             GUI.UpdateDisplay(X_Pos, Y_Pos)
                         Else
-                            If Data.GetPoint(PointRef2).Position = PointPosRef2 Then    'Points Ref 1 & 2 in Position
+                            If Data.GetPoint(PointRef2).Position = PointPosRef2 AndAlso (PointRef3 = "" OrElse Data.GetPoint(PointRef3).Position = PointPosRef3) Then    'Points Ref 1, 2 & 3 in Position
                                 ChangeSymbol(Symbol - 1)
                                 GUI.UpdateDisplay(X_Pos, Y_Pos)
-                            Else        'Points Ref 1 In Position, Points Ref 2 not in correct position
+                            Else        'Points Ref 1 In Position, Points Ref 2 or 3 not in correct position
                                 ChangeSymbol(Symbol - 2)
                                 GUI.UpdateDisplay(X_Pos, Y_Pos)
                             End If

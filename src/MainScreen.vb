@@ -1142,7 +1142,7 @@ Public Class MainScreen
 
         ResetTiles()
         ' Update all client's display
-        For X = 0 To Users.Count - 1
+        For X = Users.Count - 1 To 0 Step -1
             If Users.GetKey(X) <> "MRCCC Server" Then
                 SendWholeScreen(CStr(Users.GetKey(X)))
             End If
@@ -1212,7 +1212,7 @@ Public Class MainScreen
 
         ResetTiles()
         ' Update all client's display
-        For X = 0 To Users.Count - 1
+        For X = Users.Count - 1 To 0 Step -1
             If Users.GetKey(X) <> "MRCCC Server" Then
                 SendWholeScreen(CStr(Users.GetKey(X)))
             End If
@@ -1301,6 +1301,7 @@ Public Class MainScreen
                 fn = file
             End If
 
+            Dim Previous As LayoutData = Data
             Try
 
                 Dim sData As String
@@ -1312,14 +1313,15 @@ Public Class MainScreen
                     sData = reader.ReadToEnd() ' Load data into string
                     reader.Close()          ' Close the text-file
 
-                    ' Data is replaced only once the file has been read, so a failed read leaves
-                    ' the previous layout in place.
+                    ' Data is replaced only once the file has been read, and a failed read or
+                    ' parse puts the previous layout back.
                     Data = New LayoutData()
                     Data.OpenData(sData)
                     GUI.LoadNewData()       ' Load in the data
                 End If
 
             Catch                       ' Catch path errors
+                Data = Previous
                 MessageBox.Show("Unable to Open Data from " & fn, mrcc)
                 fn = "" ' Do not load any data
 
@@ -1590,7 +1592,8 @@ Public Class MainScreen
 
         Dim Count As Integer
 
-        For Count = 0 To Users.Count - 1
+        ' Counts down, as a user whose client has gone is removed on the way
+        For Count = Users.Count - 1 To 0 Step -1
             TransmitClient(CStr(Users.GetKey(Count)), message)
         Next 'Count
 
@@ -1613,8 +1616,8 @@ Public Class MainScreen
             Do While y < 64
                 ' Empty cells (156) are not sent, so a full screen lists only cells holding a
                 ' device, column by column. Symbols come from the layout data, not the tiles, so
-                ' the 157 marker is never sent.
-                If CurrentSymbol(x, y) <> 156 Then
+                ' the 157 marker is never sent. Sending stops once the user has been removed.
+                If CurrentSymbol(x, y) <> 156 AndAlso Users.ContainsKey(user) Then
                     TransmitClient(user, "*SYM*" & CStr(x) & Delimiter & CStr(y) & Delimiter & CStr(CurrentSymbol(x, y)))
                 End If
                 y += 1

@@ -12,8 +12,7 @@ Public Class MiscOutput
     'Device Identity Data
     Private ID As String = ""
     ''' <summary>
-    ''' True means the output is on. It changes through Misc_State, except that the mode methods
-    ''' reset the field directly.
+    ''' True means the output is on. It changes only through Misc_State.
     ''' </summary>
     Private State As Boolean = False
     Private Type As String = "Hidden"
@@ -802,13 +801,14 @@ Public Class MiscOutput
     End Function
 
     ''' <summary>
-    ''' State is set on the field, not the property, so no hardware bit is cleared here. An LED
-    ''' symbol goes up by 4, the same offset the On symbol uses, and a Hidden output shows 135.
+    ''' An output that is on is turned off through Misc_State first, which lowers its symbol and
+    ''' clears its hardware bit. An LED symbol then goes up by 4, the same offset the On symbol
+    ''' uses, and a Hidden output shows 135.
     ''' </summary>
     Public Sub EnterDesignMode() Implements DisplayLimits.IMisc.EnterDesignMode
 
         'Set state to false which means symbol will be displayed
-        State = False
+        Misc_State = False
 
         If Type = "LED" Then
             'If there Is a symbol change it to the compact view
@@ -826,7 +826,7 @@ Public Class MiscOutput
 
     ''' <summary>
     ''' Each call takes 4 off an LED symbol in Mode 0, so it relies on the symbol being raised by 4
-    ''' beforehand. State is again set on the field, so the hardware bit is left as it is.
+    ''' beforehand. An output still on from Operate Mode is turned off through Misc_State.
     ''' </summary>
     Public Sub EnterTestMode() Implements DisplayLimits.IMisc.EnterTestMode
 
@@ -839,7 +839,7 @@ Public Class MiscOutput
         End If
 
         'Set state to false which means symbol will be displayed
-        State = False
+        Misc_State = False
 
         If Mode = 2 Then
             If Type = "Hidden" Then
@@ -852,13 +852,13 @@ Public Class MiscOutput
     End Sub
 
     ''' <summary>
-    ''' A Hidden output shows 156 here, not the 135 used in the other modes. State is set on the
-    ''' field, so no hardware bit is cleared.
+    ''' A Hidden output shows 156 here, not the 135 used in the other modes. An output still on
+    ''' from Test Mode is turned off through Misc_State, with its hardware bit.
     ''' </summary>
     Public Sub EnterOperateMode() Implements DisplayLimits.IMisc.EnterOperateMode
 
         'Set state to false which means symbol will be displayed
-        State = False
+        Misc_State = False
 
         If Type = "LED" And Mode = 0 Then
             'If there Is a symbol change it to the compact view

@@ -427,10 +427,13 @@ Public Class Route
 
     Public Sub SetAutoRoutes()
         ' Only "**AUTO**" routes are set here, and they are marked as pressed before the call so
-        ' their tracks take the pressed state.
+        ' their tracks take the pressed state. Update first reads the tracks, as no processing
+        ' pass may have run yet in the new mode. A route that can't be set is reported.
         If AButtonRef = "**AUTO**" Then
             AButtonSet = True
-            CallRoute()
+            Update()
+            Dim Failure As String = CallRoute()
+            If Failure <> "" Then GUI.FeedbackReport(Failure, "MRCCC Server")
         End If
     End Sub
 

@@ -196,6 +196,7 @@ Public Class StaticMisc
                     If Microsoft.VisualBasic.Right(ID, 5) <> " Auto" Then
                         ConfigOK = False
                         MessageBox.Show("Device ID " & ID & " : Auto Button IDs must be in the form 'SigNo Auto'", Startup.mrcc)
+                    Else
                         'Check that the Remainder is a Signal
                         If Startup.Data.CheckReference(Microsoft.VisualBasic.Left(ID, Len(ID) - Len(" Auto"))) > 6 _
                         Or Startup.Data.CheckReference(Microsoft.VisualBasic.Left(ID, Len(ID) - Len(" Auto"))) = -1 Then
@@ -385,7 +386,7 @@ Public Class StaticMisc
     ''' they run while Mode is still 0.
     ''' </summary>
     Public Sub EnterDesignMode() Implements DisplayLimits.IMisc.EnterDesignMode
-        State = False
+        IMisc_State = False
         If Type = "LED" Then
             ChangeSymbol(SymbolCode + 4)
             Startup.GUI.UpdateDisplay(X_Pos, Y_Pos)
@@ -404,9 +405,9 @@ Public Class StaticMisc
                 ChangeSymbol(SymbolCode - 4)
                 Startup.GUI.UpdateDisplay(X_Pos, Y_Pos)
             End If
-            State = False
+            IMisc_State = False
         Else
-            State = False
+            IMisc_State = False
             If Type = "Hidden" Then
                 ChangeSymbol(135)
                 Startup.GUI.UpdateDisplay(X_Pos, Y_Pos)
@@ -423,7 +424,7 @@ Public Class StaticMisc
                 Startup.GUI.UpdateDisplay(X_Pos, Y_Pos)
             End If
         End If
-        State = False
+        IMisc_State = False
         If Type = "Hidden" Then
             ChangeSymbol(156)
             Startup.GUI.UpdateDisplay(X_Pos, Y_Pos)

@@ -81,9 +81,7 @@ Public Class TDBerthDisplay
             Return TextColour
         End Get
         Set(ByVal Value As Integer)
-            If Value = 0 Then
-                TextColour = Value
-            End If
+            TextColour = Value
         End Set
     End Property
 
@@ -92,9 +90,7 @@ Public Class TDBerthDisplay
             Return BackgroundColour
         End Get
         Set(ByVal Value As Integer)
-            If Value = 0 Then
-                BackgroundColour = Value
-            End If
+            BackgroundColour = Value
         End Set
     End Property
 
@@ -103,9 +99,7 @@ Public Class TDBerthDisplay
             Return Flashing
         End Get
         Set(ByVal Value As Boolean)
-            If Value = False Then
-                Flashing = Value
-            End If
+            Flashing = Value
         End Set
     End Property
 

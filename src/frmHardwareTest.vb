@@ -139,9 +139,8 @@ Partial Friend Class frmHardwareTest
             ' the previous bit.
             ReadResult.Text = ""
             If Type5_Bit.Text <> "" Then
-                Call Startup.HW.ReadBit(Type5_Bit.Text)
+                ReadResult.Text = Startup.HW.ReadBit(Type5_Bit.Text)
             End If
-            ReadResult.Text = Startup.HW.ReadBit(Type5_Bit.Text)
         Catch ex
             MessageBox.Show("You must enter a valid RPC Bit for your hardware", Startup.mrcc)
         End Try

@@ -152,7 +152,7 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
         Dim temprpcbit As String
         ' An empty box or any leading minus becomes -1, meaning no bit. For example "-5" is stored
         ' as -1.
-        If fRPCBit.Text = "" Or fRPCBit.Text.StartsWith("-") Then
+        If fRPCBit.Text = "" Or fRPCBit.Text.StartsWith("-") Or Not Integer.TryParse(fRPCBit.Text, Nothing) Then
             temprpcbit = "-1"
         Else
             temprpcbit = fRPCBit.Text

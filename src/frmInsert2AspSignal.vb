@@ -218,10 +218,10 @@ Public Class frmInsert2AspSignal
         If Get2AspSigDevice.RoutesFromSig.Count > 0 Then
             If TempObject.RoutesFromSig.Count > 0 Then
                 If Get2AspSigDevice.RoutesFromSig(0) <> TempObject.RoutesFromSig(0) Then
-                    Data.GetRoute(Get2AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
+                    If Data.CheckRouteExists(Get2AspSigDevice.RoutesFromSig(0)) Then Data.GetRoute(Get2AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
                 End If
             Else
-                Data.GetRoute(Get2AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
+                If Data.CheckRouteExists(Get2AspSigDevice.RoutesFromSig(0)) Then Data.GetRoute(Get2AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
             End If
         End If
     End Sub
@@ -264,12 +264,12 @@ Public Class frmInsert2AspSignal
             End If
             ' Empty text or any leading minus becomes -1, meaning no bit. So "-5" is stored as -1
             ' and "12" as 12.
-            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Then
+            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then
                 rpc1ref = "-1"
             Else
                 rpc1ref = RPCBitRef1.Text
             End If
-            If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Then
+            If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef2.Text, Nothing) Then
                 RPC2ref = "-1"
             Else
                 RpC2Ref = RPCBitRef2.Text
@@ -314,7 +314,7 @@ Public Class frmInsert2AspSignal
         TempObject.MiscFalse = FormPointer.AspectMiscFalse
         TempObject.AutoSig = FormPointer.AutoSig
         UpdateValidILText()
-        FormPointer.Close()
+        FormPointer.Dispose()
         FormPointer = Nothing
     End Sub
 

@@ -186,10 +186,10 @@ Public Class frmInsert3AspSignal
         If Get3AspSigDevice.RoutesFromSig.Count > 0 Then
             If TempObject.RoutesFromSig.Count > 0 Then
                 If Get3AspSigDevice.RoutesFromSig(0) <> TempObject.RoutesFromSig(0) Then
-                    Data.GetRoute(Get3AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
+                    If Data.CheckRouteExists(Get3AspSigDevice.RoutesFromSig(0)) Then Data.GetRoute(Get3AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
                 End If
             Else 'clear the asssociation
-                Data.GetRoute(Get3AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
+                If Data.CheckRouteExists(Get3AspSigDevice.RoutesFromSig(0)) Then Data.GetRoute(Get3AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
             End If
         End If
     End Sub
@@ -243,17 +243,17 @@ Public Class frmInsert3AspSignal
         If formlock = False Then
             Dim RPCBitRef1Fixed, RPCBitRef2Fixed, RPCBitRef3Fixed As String
             'Allows for empty fields
-            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Then
+            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then
                 RPCBitRef1Fixed = "-1"
             Else
                 RPCBitRef1Fixed = RPCBitRef1.Text
             End If
-            If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Then
+            If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef2.Text, Nothing) Then
                 RPCBitRef2Fixed = "-1"
             Else
                 RPCBitRef2Fixed = RPCBitRef2.Text
             End If
-            If RPCBitRef3.Text = "" Or RPCBitRef3.Text.StartsWith("-") Then
+            If RPCBitRef3.Text = "" Or RPCBitRef3.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef3.Text, Nothing) Then
                 RPCBitRef3Fixed = "-1"
             Else
                 RPCBitRef3Fixed = RPCBitRef3.Text
@@ -305,7 +305,7 @@ Public Class frmInsert3AspSignal
         TempObject.MiscFalse = ILForm.AspectMiscFalse
         TempObject.AutoSig = ILForm.AutoSig
         UpdateValidILText()
-        ILForm.Close()
+        ILForm.Dispose()
         ILForm = Nothing
     End Sub
 

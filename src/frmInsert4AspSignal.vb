@@ -192,10 +192,10 @@ Public Class frmInsert4AspSignal
         If Get4AspSigDevice.RoutesFromSig.Count > 0 Then
             If TempObject.RoutesFromSig.Count > 0 Then
                 If Get4AspSigDevice.RoutesFromSig(0) <> TempObject.RoutesFromSig(0) Then
-                    Startup.Data.GetRoute(Get4AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
+                    If Startup.Data.CheckRouteExists(Get4AspSigDevice.RoutesFromSig(0)) Then Startup.Data.GetRoute(Get4AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
                 End If
             Else
-                Startup.Data.GetRoute(Get4AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
+                If Startup.Data.CheckRouteExists(Get4AspSigDevice.RoutesFromSig(0)) Then Startup.Data.GetRoute(Get4AspSigDevice.RoutesFromSig(0)).AButtonRef = ""
             End If
         End If
     End Sub
@@ -265,10 +265,10 @@ Public Class frmInsert4AspSignal
             Dim rx4 As String
             ' An empty or negative entry means no bit. For example, "" gives -1, "-7" gives -1 and
             ' "42" gives 42.
-            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Then rx1 = "-1" Else rx1 = RPCBitRef1.Text
-            If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Then rx2 = "-1" Else rx2 = RPCBitRef2.Text
-            If RPCBitRef3.Text = "" Or RPCBitRef3.Text.StartsWith("-") Then rx3 = "-1" Else rx3 = RPCBitRef3.Text
-            If RPCBitRef4.Text = "" Or RPCBitRef4.Text.StartsWith("-") Then rx4 = "-1" Else rx4 = RPCBitRef4.Text
+            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then rx1 = "-1" Else rx1 = RPCBitRef1.Text
+            If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef2.Text, Nothing) Then rx2 = "-1" Else rx2 = RPCBitRef2.Text
+            If RPCBitRef3.Text = "" Or RPCBitRef3.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef3.Text, Nothing) Then rx3 = "-1" Else rx3 = RPCBitRef3.Text
+            If RPCBitRef4.Text = "" Or RPCBitRef4.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef4.Text, Nothing) Then rx4 = "-1" Else rx4 = RPCBitRef4.Text
             ' Only the ID, aspect, multiplexing and bits come from the controls. Symbol, routes,
             ' misc lists and AutoSig are carried over from TempObject unchanged.
             TempObject.UpdateDetails(SignalID.Text, DefaultAspect.SelectedIndex, TempObject.Symbol, Multiplexed.Checked, CInt(rx1), CInt(rx2), CInt(rx3), CInt(rx4), _
@@ -306,7 +306,7 @@ Public Class frmInsert4AspSignal
         TempObject.MiscFalse = ILList.AspectMiscFalse
         TempObject.AutoSig = ILList.AutoSig
         UpdateValidILText()
-        ILList.Close() : ILList = Nothing
+        ILList.Dispose() : ILList = Nothing
     End Sub
 
     Private Sub UpdateValidILText()

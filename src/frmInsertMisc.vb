@@ -217,7 +217,7 @@ Partial Public Class frmInsertMisc
             Dim rpc As String
             ' An empty field, or any text starting with "-" (including "-" alone or "-5"), is
             ' stored as "-1", meaning no bit reference.
-            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Then : rpc = "-1" : Else : rpc = RPCBitRef1.Text : End If
+            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then : rpc = "-1" : Else : rpc = RPCBitRef1.Text : End If
             ' Only the ID and bit reference change here. The type code is kept.
             TempObject.UpdateDetails(ID.Text, TempObject.TypeCode, rpc)
         End If

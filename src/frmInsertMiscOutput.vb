@@ -220,7 +220,7 @@ Public Class frmInsertMiscOutput
             Dim Ref As String
             ' An empty address, or any text starting with "-", is stored as -1, so "-5" and "-"
             ' both become -1.
-            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Then
+            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then
                 Ref = "-1"
             Else
                 Ref = RPCBitRef1.Text

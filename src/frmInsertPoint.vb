@@ -382,7 +382,7 @@ Public Class frmInsertPoint
             Dim tmp As String
             ' Empty text, or any text starting with '-', is stored as -1 (no bit). So "-5" also
             ' becomes -1.
-            If RPCBitRef.Text = "" Or RPCBitRef.Text.StartsWith("-") Then
+            If RPCBitRef.Text = "" Or RPCBitRef.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef.Text, Nothing) Then
                 tmp = "-1"
             Else
                 tmp = RPCBitRef.Text

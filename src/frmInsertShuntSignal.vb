@@ -144,10 +144,10 @@ Public Class frmInsertShuntSignal
         If GetShuntSigDevice.RoutesFromSig.Count > 0 Then
             If TempObject.RoutesFromSig.Count > 0 Then
                 If GetShuntSigDevice.RoutesFromSig(0) <> TempObject.RoutesFromSig(0) Then
-                    Data.GetRoute(GetShuntSigDevice.RoutesFromSig(0)).AButtonRef = ""
+                    If Data.CheckRouteExists(GetShuntSigDevice.RoutesFromSig(0)) Then Data.GetRoute(GetShuntSigDevice.RoutesFromSig(0)).AButtonRef = ""
                 End If
             Else
-                Data.GetRoute(GetShuntSigDevice.RoutesFromSig(0)).AButtonRef = ""
+                If Data.CheckRouteExists(GetShuntSigDevice.RoutesFromSig(0)) Then Data.GetRoute(GetShuntSigDevice.RoutesFromSig(0)).AButtonRef = ""
             End If
         End If
     End Sub
@@ -181,12 +181,12 @@ Public Class frmInsertShuntSignal
             Dim RPC1, RPC2 As String
             ' An empty box or any text starting with "-" counts as no bit, so "-5" becomes -1
             ' while "12" stays 12.
-            If (RPCBitRef1.Text = "") Or (RPCBitRef1.Text.StartsWith("-")) Then
+            If (RPCBitRef1.Text = "") Or (RPCBitRef1.Text.StartsWith("-")) Or (Not Integer.TryParse(RPCBitRef1.Text, Nothing)) Then
                 RPC1 = "-1"
             Else
                 RPC1 = RPCBitRef1.Text
             End If
-            If (RPCBitRef2.Text = "") Or (RPCBitRef2.Text.StartsWith("-")) Then
+            If (RPCBitRef2.Text = "") Or (RPCBitRef2.Text.StartsWith("-")) Or (Not Integer.TryParse(RPCBitRef2.Text, Nothing)) Then
                 RPC2 = "-1"
             Else
                 RPC2 = RPCBitRef2.Text
@@ -220,8 +220,8 @@ Public Class frmInsertShuntSignal
         TempObject.AutoSig = Form2.AutoSig
         UpdateValidILText()
         ' A form shown with ShowDialog is hidden rather than disposed when it closes, so its
-        ' results stay readable until this point.
-        Form2.Close()
+        ' results stay readable until it is disposed here.
+        Form2.Dispose()
         Form2 = Nothing
     End Sub
     Private Sub UpdateValidILText()

@@ -111,7 +111,7 @@ Public Class frmInsertTkSec
             Dim tRPC As String
             ' Empty text, or any text starting with "-", counts as no bit, so "-" and "-7" both
             ' become -1.
-            If RPCBitRef.Text = "" Or RPCBitRef.Text.StartsWith("-") Then
+            If RPCBitRef.Text = "" Or RPCBitRef.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef.Text, Nothing) Then
                 tRPC = "-1"
             Else
                 tRPC = RPCBitRef.Text

@@ -34,7 +34,7 @@ Public Class frmRPCConfiguration
             Me.ShowDialog()
             If MaxRPCBytes <> -1 Then
                 'Check that RPC parameters entered are valid
-                If 0 < MaxRPCBytes And MaxRPCBytes < Max_Input_Output_Bytes Then
+                If 0 < MaxRPCBytes And MaxRPCBytes <= Max_Input_Output_Bytes Then
                     Complete = True
                 Else
                     MessageBox.Show("Invalid RPC Configuration." & ControlChars.CrLf & ControlChars.CrLf & _
@@ -54,12 +54,12 @@ Public Class frmRPCConfiguration
         Try
             Input = 0
             Output = 0
-            ' Empty boxes count as zero. Non-numeric text throws and is caught below.
-            If num_SRI4.Text <> "" Then Input += 4 * CDbl(num_SRI4.Text)
-            If num_FTC.Text <> "" Then Input += CDbl(num_FTC.Text)
-            If num_SRO4.Text <> "" Then Output += 4 * CDbl(num_SRO4.Text)
-            If num_DPR.Text <> "" Then Output += CDbl(num_DPR.Text)
-            If num_QPR.Text <> "" Then Output += CDbl(num_QPR.Text)
+            ' Empty boxes count as zero. Text that is no whole number throws and is caught below.
+            If num_SRI4.Text <> "" Then Input += 4 * Integer.Parse(num_SRI4.Text)
+            If num_FTC.Text <> "" Then Input += Integer.Parse(num_FTC.Text)
+            If num_SRO4.Text <> "" Then Output += 4 * Integer.Parse(num_SRO4.Text)
+            If num_DPR.Text <> "" Then Output += Integer.Parse(num_DPR.Text)
+            If num_QPR.Text <> "" Then Output += Integer.Parse(num_QPR.Text)
             ' The larger side sets the byte count. For example, 2 SRI4 and 1 FTC give 9 input, and
             ' 1 SRO4 and 3 DPR give 7 output, so 9.
             If Input > Output Then

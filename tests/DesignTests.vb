@@ -49,6 +49,25 @@ Public Class DesignTests
                          End Sub)
             Assert.Equal(DisplayLimits.MakePoint(30, 30), Startup.Data.NameIndex("S8"))
             Assert.False(Startup.Data.NameIndex.ContainsKey("S9"))
+
+            Click(GUI.IL_Routes)                                                ' R1 deleted, then taken off the list
+            Dim Routes = Dialog(Of frmILRouteList)()
+            Run(Sub() Routes.RouteList.SelectedItem = "R1")
+            Click(Routes.DeleteButton)
+            Click(Routes.OKButton)
+            Finish()
+            ClickTile(30, 30)
+            Click(GUI.ModifyMenu_ChangeData)
+            Form = Dialog(Of T)()
+            Click(Button(Form, "EditRouteListButton"))
+            List = Dialog(Of frmILSignal)()
+            Run(Sub()
+                    List.ListBox1.SelectedIndex = 0
+                    List.RemoveButton.PerformClick()
+                End Sub)
+            Click(List.OKButton)
+            Create(Form)
+            Assert.Empty(CType(Startup.Data.GetByName("S8"), Signal).RoutesFromSig)
             Delete(30, 30)
             Assert.Equal(-1, Startup.Data.GetDeviceType(30, 30))
             Assert.False(Startup.Data.NameIndex.ContainsKey("S8"))
@@ -198,6 +217,12 @@ Public Class DesignTests
         Using New ProgramFixture(FileTests.CopyOfLayout())
             Assert.Equal({"No Track Section ID given - Please enter one"}, Insert(Of frmInsertTkSec)(GUI.InsertMenu_TrackSection, 30, 30, Sub(f) f.TkSecID.Text = ""))
             Close(Dialog(Of frmInsertTkSec)())
+            Insert(Of frmInsertTkSec)(GUI.InsertMenu_TrackSection, 31, 30, Sub(f)
+                                                                             f.TkSecID.Text = "T9"
+                                                                             f.RPCBitRef.Text = "1-"    ' As typed; no number, no bit
+                                                                             f.RPCBitRef.Text = "1-2"
+                                                                         End Sub)
+            Assert.Equal(-1, Startup.Data.GetTKSection("T9").TCInputBit)
             Dim Refused = Insert(Of frmInsert2AspSignal)(GUI.Insert_Sig_2, 30, 30, Sub(f)
                                                                                      f.SignalID.Text = "S9"
                                                                                      f.RPCBitRef1.Text = "32"

@@ -67,6 +67,14 @@ Public Class FileTests
             Assert.Equal("Unable to Open Data from " & Bad, Answer())
             Settle()
             Assert.Equal("", fn)
+            Assert.Equal(DeviceType.Points, CType(Startup.Data.GetDeviceType(6, 2), DeviceType))  ' The previous layout stays
+
+            Dim Special As String = CopyOfLayout()                              ' Version 999.9x holds nothing to read
+            File.WriteAllText(Special, File.ReadAllText(Special).Replace("RELEASE 2 (4.1)", "999.9x"))
+            Click(GUI.FileMenu_Open)
+            ChooseFile(Special)
+            Settle()
+            Assert.Equal(-1, Startup.Data.GetDeviceType(6, 2))
         End Using
     End Sub
 

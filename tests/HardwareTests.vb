@@ -21,11 +21,13 @@ Public Class HardwareTests
         Using Stack As New RPCStack, Program As New ProgramFixture
             Assert.StartsWith("Invalid RPC Configuration.", Configure("0", "0").Single())
             Dim Config = Dialog(Of frmRPCConfiguration)()
-            Run(Sub()
-                    Config.num_SRI4.Text = "1"
-                    Config.num_SRO4.Text = "1"
-                End Sub)
+            Run(Sub() Config.num_SRI4.Text = "16")                              ' 64 bytes, the most allowed
             Click(Config.OK)
+            Assert.Empty(Finish())
+            ChoosePort(False)
+            Settle()
+            Assert.Equal(64, Startup.Data.MaxRPCBytes)
+            Configure("1", "1")
             ChoosePort(True)
             Settle()
             Assert.Equal(4, Startup.Data.MaxRPCBytes)

@@ -46,6 +46,14 @@ Public Class MiscTests
             Delete(30, 30)
             Assert.Equal(-1, Startup.Data.GetDeviceType(30, 30))
             Assert.False(Startup.Data.NameIndex.ContainsKey("M8"))
+
+            Assert.Equal({"Device ID S9 Auto : Auto Button's Referenced Signal ID doesn't exist as a Signal"}, _
+                Insert(Of frmInsertMisc)(GUI.InsertMenu_MiscIP, 30, 30, Sub(f)
+                                                                          f.ID.Text = "S9 Auto"
+                                                                          f.RadioButton10.Checked = True
+                                                                          f.RPCBitRef1.Text = "-1"
+                                                                      End Sub))
+            Close(Dialog(Of frmInsertMisc)())
         End Using
     End Sub
 
@@ -117,6 +125,14 @@ Public Class MiscTests
             ClickTile(2, 2)
             ClickTile(8, 2)
             Wait(Function() Startup.Data.GetMiscState("O1") AndAlso O1.Symbol = Off + 4 AndAlso HW.RPC_Outputs(18) = 1, "O1 on")
+            Modes.Switch(GUI.ModeMenu_Design)                                   ' O1 goes off with its bit
+            Assert.Equal(Off + 4, O1.Symbol)
+            Assert.Equal(0, HW.RPC_Outputs(18))
+            Modes.Switch(GUI.ModeMenu_Test)
+            Assert.Equal(Off, O1.Symbol)
+            ClickTile(2, 2)
+            ClickTile(8, 2)
+            Wait(Function() Startup.Data.GetMiscState("O1"), "O1 on")
             ClickTile(5, 5)                                                     ' T1 occupied: S1 red
             Wait(Function() Not Startup.Data.GetMiscState("O1") AndAlso O1.Symbol = Off AndAlso HW.RPC_Outputs(18) = 0, "O1 off")
         End Using

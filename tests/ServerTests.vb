@@ -11,8 +11,8 @@ Public Class ServerTests
         Return Program
     End Function
 
-    Private Function Join(ByVal Name As String) As Terminal
-        Dim Client As New Terminal
+    Private Function Join(ByVal Name As String, Optional ByVal From As String = "127.0.0.1") As Terminal
+        Dim Client As New Terminal(From)
         Client.Send("*NEW*" & Name)
         Client.WaitFor("*CON*" & Name)
         Return Client
@@ -121,6 +121,39 @@ Public Class ServerTests
             ModeChangeFlag = False
             AnswerAll(1000)
             Assert.Null(Remaining)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Drops alice as a failed terminal does, unseen while the mode is changing.
+    ''' </summary>
+    Private Sub Drop(ByVal Alice As Terminal)
+        ModeChangeFlag = True
+        Alice.Send("*QST*13,2,L")
+        Thread.Sleep(300)
+        Alice.Reset()
+        Thread.Sleep(300)
+    End Sub
+
+    ''' <summary>
+    ''' A terminal found gone while a message goes to all, or while the mode changes, is removed
+    ''' and the others are still served.
+    ''' </summary>
+    <Fact>
+    Public Sub OthersAreServedWhenATerminalHasGone()
+        Using Program As ProgramFixture = StartServer(), Bob As Terminal = Join("bob", "127.0.0.2")
+            Drop(Join("alice"))
+            GUI.TransmitAllClients("*MSG*anyone there?")
+            Bob.WaitFor("*MSG*anyone there?")
+
+            Drop(Join("carol"))
+            Dim Before As Integer = Bob.Messages().Count
+            Click(GUI.ModeMenu_Operate)                             ' No stack: the switch ends on its message
+            Answer()
+            Assert.Equal("Unable to Connect to Hardware", Caption)
+            Settle()
+            Assert.Contains(Bob.Messages().Skip(Before), Function(m) m.StartsWith("*SYM*2,2,"))
+            Assert.Null(GUI.GetConnection("127.0.0.1"))
         End Using
     End Sub
 

@@ -8,12 +8,17 @@ Imports System.Net.Sockets
 Public Class Terminal
     Implements IDisposable
 
-    Private Client As New TcpClient
+    Private Client As TcpClient
     Private Writer As BinaryWriter
     Private Received As New List(Of String)
     Public Closed As Boolean = False
 
-    Public Sub New()
+    ''' <summary>
+    ''' The server keeps one terminal for each address, so a second one speaks from another
+    ''' loopback address.
+    ''' </summary>
+    Public Sub New(Optional ByVal From As String = "127.0.0.1")
+        Client = New TcpClient(New IPEndPoint(IPAddress.Parse(From), 0))
         Client.Connect(IPAddress.Loopback, 8001)
         Writer = New BinaryWriter(Client.GetStream())
         Dim Reader As New BinaryReader(Client.GetStream())
