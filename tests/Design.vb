@@ -41,6 +41,20 @@ Public Module Design
         Return Create(Form)
     End Function
 
+    ''' <summary>
+    ''' Modify > Change Data on the selected signal: Edit Route List, fill it and press OK, then
+    ''' press Create / Update.
+    ''' </summary>
+    Public Function ChangeRouteList(Of T As Form)(ByVal Fill As Action(Of frmILSignal)) As List(Of String)
+        Click(GUI.ModifyMenu_ChangeData)
+        Dim Form As T = Dialog(Of T)()
+        Click(Button(Form, "EditRouteListButton"))
+        Dim List = Dialog(Of frmILSignal)()
+        Run(Sub() Fill(List))
+        Click(List.OKButton)
+        Return Create(Form)
+    End Function
+
     Public Function Delete(ByVal x As Integer, ByVal y As Integer) As List(Of String)
         ClickTile(x, y)
         Click(GUI.ModifyMenu_DeleteObject)
