@@ -1,94 +1,284 @@
-Option Strict On
+Imports System.Drawing.Drawing2D
 
 Partial Public Class LayoutData
 
+#Region " Class level Data Variables "
 
-#Region " Directs Section "
+    ' Device Collections
+    Public ShuntSig As New ArrayList(20)
+    Public Sig2Asp As New ArrayList(20)
+    Public Sig3Asp As New ArrayList(20)
+    Public Sig4Asp As New ArrayList(20)
+    Public IsolatedExits As New ArrayList(20)
+    Public PlainTrack As New ArrayList(20)
+    Public Points As New ArrayList(20)
+    Public TkSec As New ArrayList(20)
+    Public MiscIO As New ArrayList(20)
+    Public MiscOP As New ArrayList(10)
+    Public PKey As New ArrayList(20)
+    ' Device Collections indexed by Device Type
+    Public Devices As New ArrayList(11)
 
-#Region " Properties "
+    ' Individual Device Locations
+    Public DeviceIndex(79, 63, 3) As Integer
+    ' (X, Y, Z)
+    ' ========
+    ' 0 Device Type
+    ' 1 Sub location
+
+#End Region
+
+#Region " Constructor "
 
     ''' <summary>
-    ''' Every signal and exit in one array, filled by CreateSignalInterface. It stays Nothing until
-    ''' that runs, so build it after loading and before the sequencer or any mode change uses it.
+    ''' Position in Devices is the type code stored in DeviceIndex layer 0, and OpenData uses the
+    ''' same codes as its Key values. Codes 1, 2, 3, 5 and 7 all refer to the one Sig2Asp list. 0 is
+    ''' shunt, 4 three aspect, 6 four aspect, 8 exits, 9 plain track, 10 points, 11 track sections,
+    ''' 12 misc input, 13 point keys and 14 misc output. Inserting at each next position acts as
+    ''' Add, and the list grows past its initial capacity of 11.
     ''' </summary>
-    Private Signals() As ISignal
+    Public Sub New()
+        Devices.Insert(0, ShuntSig)
+        Devices.Insert(1, Sig2Asp)
+        Devices.Insert(2, Sig2Asp)
+        Devices.Insert(3, Sig2Asp)
+        Devices.Insert(4, Sig3Asp)
+        Devices.Insert(5, Sig2Asp)
+        Devices.Insert(6, Sig4Asp)
+        Devices.Insert(7, Sig2Asp)
+        Devices.Insert(8, IsolatedExits)
+        Devices.Insert(9, PlainTrack)
+        Devices.Insert(10, Points)
+        Devices.Insert(11, TkSec)
+        Devices.Insert(12, MiscIO)
+        Devices.Insert(13, PKey)
+        Devices.Insert(14, MiscOP)
+        ' Mark every Location as Empty
+        Dim X As Integer
+        ' Empty is marked with -1 rather than 0 because 0 is the shunt signal type code. Loops of
+        ' 1 to 80 and 1 to 64, less one, cover indices 0 to 79 and 0 to 63.
+        For X = 1 To 80
+            Dim Y As Integer
+            For Y = 1 To 64
+                DeviceIndex(X - 1, Y - 1, 0) = -1
+                DeviceIndex(X - 1, Y - 1, 1) = 0
+            Next Y
+        Next X
+    End Sub
+
+#End Region
+
+#Region " Data Entry Validation "
+
+#Region " Validate All "
+
+    ''' <summary>
+    ''' An empty result means no errors, and the parts appear in the report in this order. The RPC
+    ''' message adds no newline after itself.
+    ''' </summary>
+    Public Function ValidateAllData() As String
+        Dim ErrorList As String = ""
+        ErrorList += ValidateAllPointKeys()
+        ErrorList += ValidateAllRoutes()
+        ErrorList += ValidateAllRequests()
+        ErrorList += ValidateAllPointIL()
+        ErrorList += ValidateAllSignalIL()
+        ErrorList += ValidateAllMiscOPIL()
+        If MaxRPCBytes = -1 Then
+            ErrorList += "RPC Hardware Configuration Not Entered"
+        End If
+        Return ErrorList
+    End Function
+
+    ''' <summary>
+    ''' Nothing is shown when validation returns an empty string.
+    ''' </summary>
+    Public Sub DisplayDataErrors()
+        Dim ErrorList As String = ValidateAllData()
+        If Not ErrorList = "" Then
+            Dim Errors As New frmErrorReport
+            Errors.ErrorBox.Text = ErrorList
+            Errors.ErrorBox.SelectionLength = 0
+            Errors.ShowDialog()
+            Errors.Close()
+            Errors = Nothing
+        End If
+    End Sub
+
+#End Region
+
+#Region " Validate All ILs "
+
+#Region " Interlocking "
+
+    Public Function ValidateAllRoutes() As String
+        Dim errorlist As String = ""
+        Dim Counter As Integer = 0
+        For Counter = 1 To Data.Routes.Count
+            errorlist += CType(Data.Routes.GetByIndex(Counter - 1), Route).ValidateILData()
+        Next
+        Return errorlist
+    End Function
+
+    Public Function ValidateAllRequests() As String
+        Dim errorlist As String = ""
+        Dim Counter As Integer = 0
+        For Counter = 1 To Data.Requests.Count
+            errorlist += CType(Data.Requests.GetByIndex(Counter - 1), Request).ValidateILData()
+        Next
+        Return errorlist
+    End Function
+
+    ''' <summary>
+    ''' Isolated exits are not checked here.
+    ''' </summary>
+    Public Function ValidateAllSignalIL() As String
+        Dim errorlist As String = ""
+        Dim counter As Integer
+        For counter = 1 To Data.ShuntSig.Count
+            errorlist += CType(Data.ShuntSig.Item(counter - 1), SignalShunt).ValidateILData()
+        Next
+        For counter = 1 To Data.Sig2Asp.Count
+            errorlist += CType(Data.Sig2Asp.Item(counter - 1), Signal2Aspect).ValidateILData()
+        Next
+        For counter = 1 To Data.Sig3Asp.Count
+            errorlist += CType(Data.Sig3Asp.Item(counter - 1), Signal3Aspect).ValidateILData()
+        Next
+        For counter = 1 To Data.Sig4Asp.Count
+            errorlist += CType(Data.Sig4Asp.Item(counter - 1), Signal4Aspect).ValidateILData()
+        Next
+        Return errorlist
+    End Function
+
+    Public Function ValidateAllPointIL() As String
+        Dim errorlist As String = ""
+        Dim Counter As Integer = 0
+        For Counter = 1 To Data.Points.Count
+            errorlist += CType(Data.Points.Item(Counter - 1), Points).ValidateILData()
+        Next
+        Return errorlist
+    End Function
+
+    Public Function ValidateAllPointKeys() As String
+        Dim errorlist As String = ""
+        Dim counter As Integer = 0
+        For counter = 1 To PKey.Count
+            ' 10 is the points type code. CheckReference gives -1 for an unknown name and 99 for
+            ' "**AUTO**", so both are reported. PointID, X_Pos and Y_Pos are late bound.
+            If CheckReference(CStr(CType(PKey.Item(counter - 1), Object).PointID)) <> 10 Then
+                errorlist += "Point Key at (" & CType(PKey.Item(counter - 1), Object).X_Pos & ", " _
+                & CType(PKey.Item(counter - 1), Object).Y_Pos & ") references Invalid Point, " _
+                & CType(PKey.Item(counter - 1), Object).PointID & vbNewLine
+            End If
+        Next
+        Return errorlist
+    End Function
+
+    Public Function ValidateAllMiscOPIL() As String
+        Dim errorlist As String = ""
+        Dim Counter As Integer = 0
+        For Counter = 1 To MiscOP.Count
+            errorlist += CType(Data.MiscOP.Item(Counter - 1), MiscOutput).ValidateILData()
+        Next
+        Return errorlist
+    End Function
+
+#End Region
+
+#End Region
+
+#End Region
+
+#Region " Misc Interface Control "
+
+#Region " Class Level data Variables "
+
+    ''' <summary>
+    ''' Nothing until CreateMiscInterface runs; the update and mode procedures below need it built
+    ''' first.
+    ''' </summary>
+    Private Miscs() As IMisc ' All Misc Devices Grouped as One.
 
 #End Region
 
 #Region " Procedures "
 
+#Region " Constructor "
+
     ''' <summary>
-    ''' Array order is shunt, 2 aspect, 3 aspect and 4 aspect signals, then exits. After each For
-    ''' loop Counter is one past its last value, which equals that list's Count, so Index += Counter
-    ''' moves to the next free slot. Example: 3 shunt signals fill 0 to 2, so 2 aspect signals start
-    ''' at 3.
+    ''' Inputs go first, then outputs. Counter ends at each loop's Count, so Index += Counter moves
+    ''' past the inputs. With no miscs, ReDim of -1 gives an empty array.
     ''' </summary>
-    Public Sub CreateSignalInterface()
+    Public Sub CreateMiscInterface()
         Dim Index As Integer
         Dim Counter As Integer
-        Dim SignalHolder() As ISignal
-        ' The upper bound is the total less one, so with no signals or exits at all the array is
-        ' empty.
-        ReDim SignalHolder( _
-        ShuntSig.Count + Sig2Asp.Count + Sig3Asp.Count + Sig4Asp.Count + IsolatedExits.Count - 1 _
-        )
+        Dim MiscHolder() As IMisc
+        ReDim MiscHolder(MiscIO.Count + MiscOP.Count - 1)
         Index = 0
-        For Counter = 0 To ShuntSig.Count - 1
-            SignalHolder(Index + Counter) = CType(ShuntSig(Counter), ISignal)
+        For Counter = 0 To MiscIO.Count - 1
+            MiscHolder(Index + Counter) = CType(MiscIO(Counter), IMisc)
         Next
         Index += Counter
-        For Counter = 0 To Sig2Asp.Count - 1
-            SignalHolder(Index + Counter) = CType(Sig2Asp(Counter), ISignal)
+        For Counter = 0 To MiscOP.Count - 1
+            MiscHolder(Index + Counter) = CType(MiscOP(Counter), IMisc)
         Next
-        Index += Counter
-        For Counter = 0 To Sig3Asp.Count - 1
-            SignalHolder(Index + Counter) = CType(Sig3Asp(Counter), ISignal)
-        Next
-        Index += Counter
-        For Counter = 0 To Sig4Asp.Count - 1
-            SignalHolder(Index + Counter) = CType(Sig4Asp(Counter), ISignal)
-        Next
-        Index += Counter
-        For Counter = 0 To IsolatedExits.Count - 1
-            SignalHolder(Index + Counter) = CType(IsolatedExits(Counter), ISignal)
-        Next
-        Signals = SignalHolder
+        Miscs = MiscHolder
     End Sub
 
-    Public Sub AspectSequencer()
-        Dim sig As ISignal
-        For Each sig In Signals
-            sig.UpdateAspect()
+#End Region
+
+#Region " Update Procedures "
+
+    Public Sub UpdateMiscs() ' Updates the State of All Miscs
+        Dim Misc As IMisc
+        For Each Misc In Miscs
+            Misc.Update()
         Next
     End Sub
+
+#End Region
+
+#Region " Change of Mode Procedures "
+
+    Public Sub MiscsToDesignMode() ' Changes all Miscs to Design Mode
+        Dim Misc As IMisc
+        For Each Misc In Miscs
+            Misc.EnterDesignMode()
+        Next
+    End Sub
+
+    Public Sub MiscsToTestMode() ' Changes all Miscs to Test Mode
+        Dim Misc As IMisc
+        For Each Misc In Miscs
+            Misc.EnterTestMode()
+        Next
+    End Sub
+
+    Public Sub MiscsToOperateMode() ' Changes all Miscs to Operate Mode
+        Dim Misc As IMisc
+        For Each Misc In Miscs
+            Misc.EnterOperateMode()
+        Next
+    End Sub
+
+#End Region
+
+#Region " Interrogation Procedures "
 
     ''' <summary>
-    ''' True if any set route starts at this signal; the loop does not stop at the first match.
+    ''' The first device with a matching ID wins. An unknown ID returns False, the same as a device
+    ''' in the off state.
     ''' </summary>
-    Public Function IsRouteSetFromSig(ByVal Signal As String) As Boolean
-        Dim Counter As Integer = 0
-        Dim Result As Boolean = False
-        For Counter = 0 To Routes.Count - 1
-            If CType(Routes.GetByIndex(Counter), Route).EntrySig = Signal And CType(Routes.GetByIndex(Counter), Route).USet Then
-                Result = True
-            End If
+    Public Function GetMiscState(ByVal MiscID As String) As Boolean
+        Dim Misc As IMisc
+        Dim HoldBool As Boolean = False ' Hold State of Misc
+        For Each Misc In Miscs
+            If Misc.ID = MiscID Then Return Misc.State
         Next
-        Return Result
+        Return HoldBool
     End Function
 
-    Public Sub SignalsToDesignMode()
-        Dim sig As ISignal
-        For Each sig In Signals
-            sig.EnterDesignMode()
-        Next
-    End Sub
-
-    Public Sub SignalsToOperateMode()
-        Dim sig As ISignal
-        For Each sig In Signals
-            sig.EnterOperateMode()
-        Next
-    End Sub
+#End Region
 
 #End Region
 
