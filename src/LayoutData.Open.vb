@@ -29,7 +29,7 @@ Partial Public Class LayoutData
                     ' Get the RPC configuration
                     MaxRPCBytes = ToInt(Mid(DataFile(7), 17))
                     ' ** Track sections
-                    Key = 11
+                    Key = DeviceType.TrackSection
                     ' The count starts at character 19, after "!TRACK SECTIONS : ".
                     Counter = FindLine("TRACK SECTIONS", DataFile)
                     NumberOfElements = ToInt(Mid(DataFile(Counter), 19))
@@ -65,7 +65,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' ** Plain Track
-                    Key = 9
+                    Key = DeviceType.Track
                     ' Plain track has no name and no RPC bit, so it goes into DeviceIndex only.
                     Counter = FindLine("PLAIN TRACK", DataFile)
                     NumberOfElements = ToInt(Mid(DataFile(Counter), 16))
@@ -83,7 +83,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' ** Points
-                    Key = 10
+                    Key = DeviceType.Points
                     Counter = FindLine("POINTS", DataFile)
                     NumberOfElements = ToInt(Mid(DataFile(Counter), 11))
                     If NumberOfElements > 0 Then
@@ -117,7 +117,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' ** Point Keys
-                    Key = 13
+                    Key = DeviceType.PointKey
                     ' Point keys register no name; their point reference is checked later by
                     ' ValidateAllPointKeys.
                     Counter = FindLine("POINT KEYS", DataFile)
@@ -134,7 +134,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' ** Exits
-                    Key = 8
+                    Key = DeviceType.Exit
                     Counter = FindLine("EXITS", DataFile)
                     NumberOfElements = ToInt(Mid(DataFile(Counter), 10))
                     If NumberOfElements > 0 Then
@@ -165,7 +165,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' ** Shunt Signals
-                    Key = 0
+                    Key = DeviceType.Shunt
                     Counter = FindLine("SHUNT SIGNALS", DataFile)
                     NumberOfElements = ToInt(Mid(DataFile(Counter), 18))
                     If NumberOfElements > 0 Then
@@ -206,7 +206,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' ** Two Aspect Signals
-                    Key = 2
+                    Key = DeviceType.Signal2
                     ' Always stored under type code 2, though codes 1, 3, 5 and 7 refer to the
                     ' same list.
                     Counter = FindLine("2 ASPECT SIGNALS", DataFile)
@@ -246,7 +246,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' **Three Aspect Signals
-                    Key = 4
+                    Key = DeviceType.Signal3
                     ' Type code 4. There are three RPC fields, 9 to 11, and the route count is in
                     ' field 12.
                     Counter = FindLine("3 ASPECT SIGNALS", DataFile)
@@ -285,7 +285,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' ** Four Aspect Signals
-                    Key = 6
+                    Key = DeviceType.Signal4
                     ' Type code 6. There are four RPC fields, 9 to 12, and the route count is in
                     ' field 13.
                     Counter = FindLine("4 ASPECT SIGNALS", DataFile)
@@ -326,7 +326,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' **MISC INPUT
-                    Key = 12
+                    Key = DeviceType.Misc
                     ' Type code 12. Field 4 is the RPC bit, and each record is a single line.
                     Counter = FindLine("MISC INPUT", DataFile)
                     NumberOfElements = ToInt(Mid(DataFile(Counter), 15))
@@ -348,7 +348,7 @@ Partial Public Class LayoutData
                         Next SubIndex
                     End If
                     ' **MISC OUTPUT
-                    Key = 14
+                    Key = DeviceType.MiscOP
                     ' Type code 14. Field 5 is the AND flag, and fields 6 to 25 are five groups of
                     ' flag, type, ID and condition, so every record must have all 26 fields.
                     Counter = FindLine("MISC OUTPUT", DataFile)

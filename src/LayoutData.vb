@@ -163,9 +163,9 @@ Partial Public Class LayoutData
         Dim errorlist As String = ""
         Dim counter As Integer = 0
         For counter = 1 To PKey.Count
-            ' 10 is the points type code. CheckReference gives -1 for an unknown name and 99 for
+            ' CheckReference gives -1 for an unknown name and 99 for
             ' "**AUTO**", so both are reported. PointID, X_Pos and Y_Pos are late bound.
-            If CheckReference(CStr(CType(PKey.Item(counter - 1), Object).PointID)) <> 10 Then
+            If CheckReference(CStr(CType(PKey.Item(counter - 1), Object).PointID)) <> DeviceType.Points Then
                 errorlist += "Point Key at (" & CType(PKey.Item(counter - 1), Object).X_Pos & ", " _
                 & CType(PKey.Item(counter - 1), Object).Y_Pos & ") references Invalid Point, " _
                 & CType(PKey.Item(counter - 1), Object).PointID & vbNewLine

@@ -154,7 +154,7 @@ Public Class TrackSection
 
             'If track is becomming occupied
             If (Value = True) And (TrackOcc = False) Then
-                ' Only plain track (type 9) and points (type 10) have their symbols changed. Any
+                ' Only plain track and points have their symbols changed. Any
                 ' other device type found at a stored position is skipped.
                 For Count = 0 To (TrackElements.Count - 1)
                     ElementPoint = CType(TrackElements.Item(Count), Point)
@@ -162,10 +162,10 @@ Public Class TrackSection
                     'Change symbol to Occupied
                     Select Case Data.GetDeviceType(ElementPoint.X, ElementPoint.Y)
 
-                        Case 9  'Plain Track
+                        Case DeviceType.Track
                             CType(Data.GetDevice(ElementPoint.X, ElementPoint.Y), PlainTrack).OccupyTrack()
 
-                        Case 10 'Points
+                        Case DeviceType.Points
                             CType(Data.GetDevice(ElementPoint.X, ElementPoint.Y), Points).OccupyTrack()
 
                     End Select
@@ -203,10 +203,10 @@ Public Class TrackSection
                     'Change symbol to Unoccupied
                     Select Case Data.GetDeviceType(ElementPoint.X, ElementPoint.Y)
 
-                        Case 9  'Plain Track
+                        Case DeviceType.Track
                             CType(Data.GetDevice(ElementPoint.X, ElementPoint.Y), PlainTrack).ClearTrack()
 
-                        Case 10 'Points
+                        Case DeviceType.Points
                             CType(Data.GetDevice(ElementPoint.X, ElementPoint.Y), Points).ClearTrack()
 
                     End Select
@@ -243,10 +243,10 @@ Public Class TrackSection
                     'Change symbol to show forming part
                     Select Case Data.GetDeviceType(ElementPoint.X, ElementPoint.Y)
 
-                        Case 9  'Plain Track
+                        Case DeviceType.Track
                             CType(Data.GetDevice(ElementPoint.X, ElementPoint.Y), PlainTrack).SubRouteSet()
 
-                        Case 10 'Points
+                        Case DeviceType.Points
                             CType(Data.GetDevice(ElementPoint.X, ElementPoint.Y), Points).SubRouteSet()
                     End Select
                 Next
@@ -260,10 +260,10 @@ Public Class TrackSection
                     'Change symbol to show no longer forming part
                     Select Case Data.GetDeviceType(ElementPoint.X, ElementPoint.Y)
 
-                        Case 9  'Plain Track
+                        Case DeviceType.Track
                             CType(Data.GetDevice(ElementPoint.X, ElementPoint.Y), PlainTrack).SubRouteClr()
 
-                        Case 10 'Points
+                        Case DeviceType.Points
                             CType(Data.GetDevice(ElementPoint.X, ElementPoint.Y), Points).SubRouteClr()
                     End Select
                 Next
@@ -410,8 +410,8 @@ Public Class TrackElement
     Public Function ValidateTk() As Boolean
         ValidateTk = True
         ' An element with no section assignment always passes. An assigned one must name a
-        ' reference for which CheckReference returns 11.
-        If (Not (Data.CheckReference(TkAssn) = 11)) And (TkAssnTF = True) Then
+        ' track section.
+        If (Not (Data.CheckReference(TkAssn) = DeviceType.TrackSection)) And (TkAssnTF = True) Then
             ValidateTk = False
             MessageBox.Show("Track Section Reference is not Valid - Ensure it exists before referencing it", mrcc)
         End If
@@ -493,17 +493,17 @@ Public Class PlainTrack
         End If
 
         'Validate Point Position Assignment
-        If ((Data.CheckReference(PointRef1) <> 10) Or (PointPosRef1 = "")) And (PointAssnTF = True) Then
+        If ((Data.CheckReference(PointRef1) <> DeviceType.Points) Or (PointPosRef1 = "")) And (PointAssnTF = True) Then
             Validate = False
             MessageBox.Show("Point Association Reference 1: " & PointRef1 & " is not Valid" & vbNewLine & "Ensure it exists and has Valid Position entered before referencing it", mrcc)
         End If
         ' Ref2 and Ref3 are optional. They are checked only when given, but then need the same
         ' type and a position.
-        If ((Data.CheckReference(PointRef2) <> 10) Or (PointPosRef2 = "")) And (PointAssnTF = True) And (PointRef2 <> "") Then
+        If ((Data.CheckReference(PointRef2) <> DeviceType.Points) Or (PointPosRef2 = "")) And (PointAssnTF = True) And (PointRef2 <> "") Then
             Validate = False
             MessageBox.Show("Point Association Reference 2: " & PointRef2 & " is not Valid" & vbNewLine & "Ensure it exists and has Valid Position entered before referencing it", mrcc)
         End If
-        If ((Data.CheckReference(PointRef3) <> 10) Or (PointPosRef3 = "")) And (PointAssnTF = True) And (PointRef3 <> "") Then
+        If ((Data.CheckReference(PointRef3) <> DeviceType.Points) Or (PointPosRef3 = "")) And (PointAssnTF = True) And (PointRef3 <> "") Then
             Validate = False
             MessageBox.Show("Point Association Reference 3: " & PointRef3 & " is not Valid" & vbNewLine & "Ensure it exists and has Valid Position entered before referencing it", mrcc)
         End If

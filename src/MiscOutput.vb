@@ -281,25 +281,25 @@ Public Class MiscOutput
         If (Type <> -1) And (Condition <> "") Then
 
             Select Case Type
-                Case 2 '2 Aspect Signal
+                Case DeviceType.Signal2
                     If Condition = "Not Red" Or Condition = "Red" Or Condition = "Green" Then
                     Else
                         OK = False
                     End If
 
-                Case 4 ' 3 Aspect - Low Control Signal
+                Case DeviceType.Signal3 ' Low Control Signal
                     If Condition = "Not Red" Or Condition = "Red" Or Condition = "Yellow" Or Condition = "Green" Then
                     Else
                         OK = False
                     End If
 
-                Case 6 ' 4 Aspect - Low Control Signal
+                Case DeviceType.Signal4 ' Low Control Signal
                     If Condition = "Not Red" Or Condition = "Red" Or Condition = "Yellow" Or Condition = "Double Yellow" Or Condition = "Green" Then
                     Else
                         OK = False
                     End If
 
-                Case 0 'Shunt Signal
+                Case DeviceType.Shunt
                     If Condition = "Not Red" Or Condition = "Stop" Or Condition = "Proceed" Then
                     Else
                         OK = False
@@ -311,19 +311,19 @@ Public Class MiscOutput
                         OK = False
                     End If
 
-                Case 10 'point
+                Case DeviceType.Points
                     If Condition = "Normal" Or Condition = "Reverse" Then
                     Else
                         OK = False
                     End If
 
-                Case 11 'TK
+                Case DeviceType.TrackSection
                     If Condition = "Occupied" Or Condition = "Clear" Then
                     Else
                         OK = False
                     End If
 
-                Case 12 'Misc
+                Case DeviceType.Misc
                     If Condition = "True" Or Condition = "False" Then
                     Else
                         OK = False
@@ -384,8 +384,8 @@ Public Class MiscOutput
                 ' so a missing device always gives a message.
                 ErrorCode = Data.CheckReference(DeviceID)
                 If (DevType <> ErrorCode) Then
-                    ' For a Misc line, type 12, a reference code of 14 is accepted as well as 12.
-                    If ((ErrorCode = 14) And (DevType = 12)) = False Then
+                    ' For a Misc line a misc output is accepted as well as a misc input.
+                    If ((ErrorCode = DeviceType.MiscOP) And (DevType = DeviceType.Misc)) = False Then
                         'Not Found in Misc As we are checking for Misc reference
                         MessageString = MessageString & "Misc Output " & ID & ", " & GetDeviceTypeStr(DevType) & " " & DeviceID & " Does Not Exist" & vbNewLine
                     End If
@@ -397,25 +397,25 @@ Public Class MiscOutput
         Return MessageString
     End Function
 
-    Private Function GetDeviceTypeStr(ByVal DeviceType As Integer) As String
+    Private Function GetDeviceTypeStr(ByVal DevType As Integer) As String
         'Converts DeviceType integer to string
 
         Dim TypeStr As String = ""
 
-        Select Case DeviceType
-            Case 0
+        Select Case DevType
+            Case DeviceType.Shunt
                 TypeStr = "Shunt Signal"
-            Case 2
+            Case DeviceType.Signal2
                 TypeStr = "2 Aspect Signal"
-            Case 4
+            Case DeviceType.Signal3
                 TypeStr = "3 Aspect Signal"
-            Case 6
+            Case DeviceType.Signal4
                 TypeStr = "4 Aspect Signal"
-            Case 10
+            Case DeviceType.Points
                 TypeStr = "Point"
-            Case 11
+            Case DeviceType.TrackSection
                 TypeStr = "Track Section"
-            Case 12
+            Case DeviceType.Misc
                 TypeStr = "Misc Device"
             Case 15
                 TypeStr = "Route"
@@ -695,7 +695,7 @@ Public Class MiscOutput
 
         Select Case DevType
 
-            Case 0 'Shunt Signal
+            Case DeviceType.Shunt
 
                 ' DirectCast needs the named device to be of this signal class, so an ID of
                 ' another kind throws here. Aspect codes used below are 0 red or stop, 1 yellow or
@@ -712,7 +712,7 @@ Public Class MiscOutput
                         If AspectStatus = 1 Then TF = True
                 End Select
 
-            Case 2 '2 Aspect Signal
+            Case DeviceType.Signal2
 
                 ' Green on a 2 aspect signal is code 3, the same code as on 3 and 4 aspect
                 ' signals.
@@ -727,7 +727,7 @@ Public Class MiscOutput
                         If AspectStatus = 3 Then TF = True
                 End Select
 
-            Case 4 ' 3 Aspect - Low Control Signal
+            Case DeviceType.Signal3 ' Low Control Signal
 
                 AspectStatus = DirectCast(Data.GetByName(DevID), Signal3Aspect).SigAspect
 
@@ -742,7 +742,7 @@ Public Class MiscOutput
                         If AspectStatus = 3 Then TF = True
                 End Select
 
-            Case 6 '4 Aspect - Low Control Signal
+            Case DeviceType.Signal4 ' Low Control Signal
 
                 AspectStatus = DirectCast(Data.GetByName(DevID), Signal4Aspect).SigAspect
 
@@ -759,7 +759,7 @@ Public Class MiscOutput
                         If AspectStatus = 3 Then TF = True
                 End Select
 
-            Case 10 'Point
+            Case DeviceType.Points
 
                 ' Only the first letter of the condition is compared, "N" for Normal and "R" for
                 ' Reverse, so Position must hold that letter.
@@ -767,7 +767,7 @@ Public Class MiscOutput
                     TF = True
                 End If
 
-            Case 11 'Track Section - Can Be Occupied Or Clear
+            Case DeviceType.TrackSection ' Can Be Occupied Or Clear
                 ' Any condition other than "Clear" is treated as "Occupied".
                 TF = Data.GetTKSection(DevID).TOcc
 
@@ -775,7 +775,7 @@ Public Class MiscOutput
                     TF = Not TF
                 End If
 
-            Case 12 'Misc - Can be On Or Off
+            Case DeviceType.Misc ' Can be On Or Off
                 ' Any condition other than "False" is treated as "True".
                 TF = Data.GetMiscState(DevID)
                 If LineCond = "False" Then

@@ -242,10 +242,10 @@ Public Class Points
             If Not Data.ValidateRPCBit(Me.RPCOutputBit) Then Valid1 = False
         End If
         ' Reference 1 is required whenever an association is on, and reference 2 is optional.
-        ' Each reference must report type 10 from CheckReference, must have an expected
+        ' Each reference must name points, must have an expected
         ' position, and must not name this point.
         If PointAssnTF Then
-            If Not (Data.CheckReference(PointRef1) = 10) <> False Or PointPosRef1 = "" Then
+            If Data.CheckReference(PointRef1) <> DeviceType.Points Or PointPosRef1 = "" Then
                 Valid1 = False
                 MessageBox.Show("PointAssociation Reference 1: " & PointRef1 & " is not Valid - Ensure it exists and has Valid position before referencing it", mrcc)
             Else
@@ -255,7 +255,7 @@ Public Class Points
                 End If
             End If
             If Not PointRef2 = "" Then
-                If Not (Data.CheckReference(PointRef2) = 10) <> False Or PointPosRef2 = "" Then
+                If Data.CheckReference(PointRef2) <> DeviceType.Points Or PointPosRef2 = "" Then
                     Valid1 = False
                     MessageBox.Show("PointAssociation Reference 2: " & PointRef2 & " is not Valid - Ensure it exists and has Valid position before referencing it", mrcc)
                 Else
@@ -267,9 +267,8 @@ Public Class Points
             End If
         End If
         If Not WorksWithRef = "" Then
-            ' Type 10 is the same code that must be present before the target is cast to
-            ' Points below.
-            If Not Data.CheckReference(WorksWithRef) = 10 Then
+            ' Only points pass, so the target can be cast to Points below.
+            If Data.CheckReference(WorksWithRef) <> DeviceType.Points Then
                 Valid1 = False
                 MessageBox.Show("Works With Point Reference: " & WorksWithRef & " is not Valid - Ensure it exists before referencing it", mrcc)
             Else
@@ -313,13 +312,13 @@ Public Class Points
         'Returns an Error Report for each problem found
         Dim Report As String = ""
         If Not ILMiscTrue = "" Then
-            ' A misc reference is accepted only when CheckReference returns 12 or 14.
-            If Not (Data.CheckReference(ILMiscTrue) = 12 Or Data.CheckReference(ILMiscTrue) = 14) Then
+            ' A misc reference is accepted only when it names a misc input or a misc output.
+            If Not (Data.CheckReference(ILMiscTrue) = DeviceType.Misc Or Data.CheckReference(ILMiscTrue) = DeviceType.MiscOP) Then
                 Report = Report & "Point " & Reference & ": References Non Existant Misc. Device " & ILMiscTrue & ControlChars.CrLf
             End If
         End If
         If Not ILMiscFalse = "" Then
-            If Not (Data.CheckReference(ILMiscFalse) = 12 Or Data.CheckReference(ILMiscFalse) = 14) Then
+            If Not (Data.CheckReference(ILMiscFalse) = DeviceType.Misc Or Data.CheckReference(ILMiscFalse) = DeviceType.MiscOP) Then
                 Report = Report & "Point " & Reference & ": References Non Existant Misc. Device " & ILMiscFalse & ControlChars.CrLf
             End If
         End If

@@ -171,8 +171,8 @@ Public Class Route
         If EntrySig = "" Then
             ErrMsg += "Route " & RouteName & ": No Entry Signal Specified" & ControlChars.CrLf
         Else
-            ' Signal references are accepted only when CheckReference returns 0 to 8.
-            If Data.CheckReference(EntrySig) < 0 Or Data.CheckReference(EntrySig) > 8 Then
+            ' Signal references are accepted only when they name a signal or an exit.
+            If Data.CheckReference(EntrySig) < DeviceType.Shunt Or Data.CheckReference(EntrySig) > DeviceType.Exit Then
                 ErrMsg += "Route " & RouteName & ": Entry Signal " & EntrySig & " is not a Valid Signal Reference" + ControlChars.CrLf
             End If
         End If
@@ -180,7 +180,7 @@ Public Class Route
         If ExitSig = "" Then
             ErrMsg += "Route " & RouteName & ": No Exit Signal Specified" & ControlChars.CrLf
         Else
-            If Data.CheckReference(ExitSig) < 0 Or Data.CheckReference(ExitSig) > 8 Then
+            If Data.CheckReference(ExitSig) < DeviceType.Shunt Or Data.CheckReference(ExitSig) > DeviceType.Exit Then
                 ErrMsg += "Route " & RouteName & ": Exit Signal " & ExitSig & " is not a Valid Signal Reference" + ControlChars.CrLf
             End If
         End If
@@ -190,9 +190,8 @@ Public Class Route
         End If
         'B: Check that the MiscTrue variable is an MISC or blank
         If ILMiscTrue <> "" Then
-            ' Misc conditions may name a misc or an auto button, shown by CheckReference returning
-            ' 12 or 14.
-            If Not (Data.CheckReference(ILMiscTrue) = 12 Or Data.CheckReference(ILMiscTrue) = 14) Then 'Not a Misc or Auto Button
+            ' Misc conditions may name a misc input, an auto button among them, or a misc output.
+            If Not (Data.CheckReference(ILMiscTrue) = DeviceType.Misc Or Data.CheckReference(ILMiscTrue) = DeviceType.MiscOP) Then 'Not a Misc or Auto Button
                 ErrMsg += "Route " & RouteName & ": Misc. True Condition " & ILMiscTrue & " is not a Valid Misc. Device" & ControlChars.CrLf
             End If
             'Check that an Auto Route does not have miscs called
@@ -202,7 +201,7 @@ Public Class Route
         End If
         'C: Check that the MiscFalse variable is an MISC or Blank
         If ILMiscFalse <> "" Then
-            If Not (Data.CheckReference(ILMiscFalse) = 12 Or Data.CheckReference(ILMiscFalse) = 14) Then 'Not a Misc or Auto Button
+            If Not (Data.CheckReference(ILMiscFalse) = DeviceType.Misc Or Data.CheckReference(ILMiscFalse) = DeviceType.MiscOP) Then 'Not a Misc or Auto Button
                 ErrMsg += "Route " & RouteName & ": Misc. False Condition " & ILMiscFalse & " is not a Valid Misc. Device" & ControlChars.CrLf
             End If
             'Check that an Auto Route does not have miscs called
@@ -213,7 +212,7 @@ Public Class Route
         'D: Check that the early release track variable is a track or blank
         If EarlyReleaseTk <> "" Then
             Select Case Data.CheckReference(EarlyReleaseTk)
-                Case 11 'Is a Track
+                Case DeviceType.TrackSection
                 Case Else : ErrMsg += "Route " & RouteName & ": Early Release Track " & EarlyReleaseTk & " is not a Valid Track Section" & ControlChars.CrLf
             End Select
             'Check that an Auto Route does not have early release track
@@ -223,12 +222,11 @@ Public Class Route
         End If
         'E: Check that the AButtonRef variable is an automatic button ID or Blank
         If AButton <> "" And AButton <> "**AUTO**" Then
-            If Data.CheckReference(AButton) <> 12 Then
+            If Data.CheckReference(AButton) <> DeviceType.Misc Then
                 'Error
                 ErrMsg += "Route " & RouteName & ": Auto Button Reference " & AButton & " is not a Valid Auto Button" & ControlChars.CrLf
             Else
-                ' The cast is reached only when CheckReference returned 12. Beyond that type
-                ' check, the misc's own type must also be "Auto".
+                ' The cast is reached only for a misc input, whose own type must also be "Auto".
                 If CType(Data.GetByName(AButton), StaticMisc).MiscType <> "Auto" Then
                     ErrMsg += "Route " & RouteName & ": Auto Button Reference " & AButton & " is not a Valid Auto Button" & ControlChars.CrLf
                 End If
@@ -240,7 +238,7 @@ Public Class Route
         Else
             For u = 1 To TrackSections.Count
                 Select Case Data.CheckReference(TrackSections(u - 1))
-                    Case 11 'Is Track - okay
+                    Case DeviceType.TrackSection
                     Case Else : ErrMsg += "Route " & RouteName & ": Tracks Clear List, Track " & TrackSections(u - 1) & " is not a Valid Track Section" & ControlChars.CrLf
                 End Select
             Next
@@ -271,7 +269,7 @@ Public Class Route
         End If
         For u = 1 To NPoints.Count
             'Check that the point is valid
-            If Not Data.CheckReference(NPoints(u - 1)) = 10 Then
+            If Data.CheckReference(NPoints(u - 1)) <> DeviceType.Points Then
                 ErrMsg += "Route " & RouteName & ": Points Normal List, Point " & NPoints(u - 1) & " is not a Valid Point" + ControlChars.CrLf
             End If
         Next
@@ -280,7 +278,7 @@ Public Class Route
         End If
         For u = 1 To RPoints.Count
             'Check that the point is valid
-            If Not Data.CheckReference(RPoints(u - 1)) = 10 Then
+            If Data.CheckReference(RPoints(u - 1)) <> DeviceType.Points Then
                 ErrMsg += "Route " & RouteName & ": Points Reverse List, Point " & RPoints(u - 1) & " is not a Valid Point" + ControlChars.CrLf
             Else
                 'Check that a point is not in both lists

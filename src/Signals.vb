@@ -136,16 +136,16 @@ Public Class Signal : Inherits ScreenElements
         End If
 
         If MiscTrue <> "" Then
-            ' Only reference codes 12 and 14 are accepted as Misc devices. An empty reference
-            ' skips this check.
-            If Not (Data.CheckReference(MiscTrue) = 12 Or Data.CheckReference(MiscTrue) = 14) Then
+            ' Only a misc input or a misc output is accepted. An empty reference skips this
+            ' check.
+            If Not (Data.CheckReference(MiscTrue) = DeviceType.Misc Or Data.CheckReference(MiscTrue) = DeviceType.MiscOP) Then
                 text += "Signal " & SignalNumber & ": Misc. True Reference, " & MiscTrue & _
                  " is not a Valid Misc. Device." & vbCrLf
             End If
         End If
 
         If MiscFalse <> "" Then
-            If Not (Data.CheckReference(MiscFalse) = 12 Or Data.CheckReference(MiscFalse) = 14) Then
+            If Not (Data.CheckReference(MiscFalse) = DeviceType.Misc Or Data.CheckReference(MiscFalse) = DeviceType.MiscOP) Then
                 text += "Signal " & SignalNumber & ": Misc. False Reference, " & MiscFalse & _
                  " is not a Valid Misc. Device." & vbCrLf
             End If
@@ -202,17 +202,16 @@ Public Class Signal : Inherits ScreenElements
 
                 'Get Aspect of next signal/isolated joiner
                 Select Case Data.CheckReference(SigID)
-                    ' A reference code other than 0, 2, 4, 6 or 8 leaves exitsigaspect as it
-                    ' was.
-                    Case 0 'Shunt Signal
+                    ' Any other device type leaves exitsigaspect as it was.
+                    Case DeviceType.Shunt
                         exitsigaspect = CType(Data.GetByName(SigID), SignalShunt).Aspect
-                    Case 2 '2 Aspect Signal
+                    Case DeviceType.Signal2
                         exitsigaspect = CType(Data.GetByName(SigID), Signal2Aspect).Aspect
-                    Case 4 '3 Aspect Signal 
+                    Case DeviceType.Signal3
                         exitsigaspect = CType(Data.GetByName(SigID), Signal3Aspect).Aspect
-                    Case 6 '4 Aspect Signal
+                    Case DeviceType.Signal4
                         exitsigaspect = CType(Data.GetByName(SigID), Signal4Aspect).Aspect
-                    Case 8
+                    Case DeviceType.Exit
                         exitsigaspect = CType(Data.GetByName(SigID), IsolatedExit).Aspect
                 End Select
             End If

@@ -198,7 +198,7 @@ Public Class StaticMisc
                         MessageBox.Show("Device ID " & ID & " : Auto Button IDs must be in the form 'SigNo Auto'", Startup.mrcc)
                     Else
                         'Check that the Remainder is a Signal
-                        If Startup.Data.CheckReference(Microsoft.VisualBasic.Left(ID, Len(ID) - Len(" Auto"))) > 6 _
+                        If Startup.Data.CheckReference(Microsoft.VisualBasic.Left(ID, Len(ID) - Len(" Auto"))) > DeviceType.Signal4 _
                         Or Startup.Data.CheckReference(Microsoft.VisualBasic.Left(ID, Len(ID) - Len(" Auto"))) = -1 Then
                             ConfigOK = False
                             MessageBox.Show("Device ID " & ID & " : Auto Button's Referenced Signal ID doesn't exist as a Signal", Startup.mrcc)

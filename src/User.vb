@@ -67,7 +67,7 @@ Public Class User
             Select Case Request.pLorR
                 Case "L"c    'Left Mouse Button Click
                     Select Case Data.GetDeviceType(Request.pX, Request.pY)
-                        Case 0 To 8 'Signal, Platform, FPL, Section, Points, Body
+                        Case DeviceType.Shunt To DeviceType.Exit
                             If EntrySignalClicked = "" Then
                                 EntrySignalClicked = Data.GetByXY(Request.pX, Request.pY)   'First Click is entry signal
                             Else
@@ -80,45 +80,45 @@ Public Class User
                                 End If
                                 EntrySignalClicked = ""
                             End If
-                        Case 10
+                        Case DeviceType.Points
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                             Dim ID As String = Data.GetByXY(Request.pX, Request.pY)
                             RequestKeyL(ID)
-                        Case 11
+                        Case DeviceType.TrackSection
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                             If Mode = 1 Then
                                 Dim ID As String = Data.GetByXY(Request.pX, Request.pY)
                                 SimulateTCOcc(ID)
                             End If
-                        Case 12
+                        Case DeviceType.Misc
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                             'Get Misc Reference and process.
                             Dim ID As String = Data.GetByXY(Request.pX, Request.pY)
                             RequestSetMisc(ID)
-                        Case 14
+                        Case DeviceType.MiscOP
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                         Case Else
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                     End Select
                 Case "R"c    'Right Mouse Button Click
                     Select Case Data.GetDeviceType(Request.pX, Request.pY)
-                        Case 0 To 8 'Signal, Platform, FPL, Section, Points, Body
+                        Case DeviceType.Shunt To DeviceType.Exit
                             RequestRouteCancel(Request.pX, Request.pY)
-                        Case 10
+                        Case DeviceType.Points
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                             Dim ID As String = Data.GetByXY(Request.pX, Request.pY)
                             RequestKeyR(ID)
-                        Case 11
+                        Case DeviceType.TrackSection
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                             If Mode = 1 Then
                                 Dim ID As String = Data.GetByXY(Request.pX, Request.pY)
                                 SimulateTCClr(ID)
                             End If
-                        Case 12
+                        Case DeviceType.Misc
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                             Dim ID As String = Data.GetByXY(Request.pX, Request.pY)
                             RequestCancelMisc(ID)
-                        Case 14
+                        Case DeviceType.MiscOP
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked
                         Case Else
                             EntrySignalClicked = "" 'Clear Route if something Else Clicked

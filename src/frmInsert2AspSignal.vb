@@ -3,7 +3,7 @@ Public Class frmInsert2AspSignal
     ''' <summary>
     ''' Index into Data.Devices, also stored in the first slot of DeviceIndex.
     ''' </summary>
-    Dim ObjectType As Integer = 2                   'This is the ArrayList Position for the Object to create
+    Dim ObjectType As Integer = DeviceType.Signal2                   'This is the ArrayList Position for the Object to create
     Dim ObjectLocation As Integer = -1              'This is the ArrayList Location for the Object
     ''' <summary>
     ''' Working copy edited by the controls. The stored device changes only on Create/Update.

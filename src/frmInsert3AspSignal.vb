@@ -4,7 +4,7 @@ Public Class frmInsert3AspSignal
     ''' <summary>
     ''' Index into Data.Devices, and the value written to DeviceIndex(x, y, 0) for this device.
     ''' </summary>
-    Private ObjectType As Integer = 4
+    Private ObjectType As Integer = DeviceType.Signal3
     Private ObjectLocation As Integer = -1
     Private TempObject As Signal3Aspect = New Signal3Aspect(DisplayLimits.CurrentX, DisplayLimits.CurrentY, "", 0, 0, False, -1, -1, -1, _
             New ArrayList(1), "", "", False)

@@ -5,7 +5,7 @@ Public Class frmInsert4AspSignal
     ''' <summary>
     ''' Also written into layer 0 of DeviceIndex to mark the cell as holding this device type.
     ''' </summary>
-    Private ObjectType As Integer = 6 'Type value for device Form is editing
+    Private ObjectType As Integer = DeviceType.Signal4 'Type value for device Form is editing
     ''' <summary>
     ''' -1 means the grid cell is empty, so Create/Update adds a new signal.
     ''' </summary>

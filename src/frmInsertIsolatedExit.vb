@@ -1,7 +1,7 @@
 Public Class frmInsertIsolatedExit
     Inherits System.Windows.Forms.Form
 
-    Dim ObjectType As Integer = 8
+    Dim ObjectType As Integer = DeviceType.Exit
     Dim ObjectLocation As Integer = -1
 
     ''' <summary>

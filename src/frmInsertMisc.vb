@@ -1,7 +1,7 @@
 Partial Public Class frmInsertMisc
     Inherits System.Windows.Forms.Form
 
-    Private ObjectType As Integer = 12
+    Private ObjectType As Integer = DeviceType.Misc
     Private ObjectLocation As Integer = -1
     ''' <summary>
     ''' Set at construction, so it holds the cell current when the form is created.

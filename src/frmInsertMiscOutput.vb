@@ -1,5 +1,5 @@
 Public Class frmInsertMiscOutput
-    Private ObjectType As Integer = 14
+    Private ObjectType As Integer = DeviceType.MiscOP
     Private ObjectLocation As Integer = -1
     ''' <summary>
     ''' Built when the form is constructed, so it takes CurrentX and CurrentY as they are at that
@@ -126,7 +126,7 @@ Public Class frmInsertMiscOutput
         Dim Index As Integer
         Active.Checked = ActiveTF
         For Index = 0 To TypeList.Items.Count - 1
-            If CalcSelectedIndex(Index) = TypeCode Then TypeList.SelectedIndex = Index
+            If ListDeviceType(Index) = TypeCode Then TypeList.SelectedIndex = Index
         Next
         DeviceID.Text = ID
         Condition.SelectedIndex = Condition.Items.IndexOf(Cond)
@@ -135,7 +135,7 @@ Public Class frmInsertMiscOutput
     Private Sub LineTypeChanged(ByVal Line As Integer, ByVal TypeList As ComboBox)
         If Not formlock Then
             Dim Types() As Integer = LineTypes(TempObject)
-            Types(Line - 1) = CalcSelectedIndex(TypeList.SelectedIndex)
+            Types(Line - 1) = ListDeviceType(TypeList.SelectedIndex)
             CopyDetails(TempObject, TempObject, TempObject.TypeCode, TempObject.ILAndTF, Types)
         End If
     End Sub
@@ -233,30 +233,31 @@ Public Class frmInsertMiscOutput
     End Sub
 
     ''' <summary>
-    ''' Maps 1 to 8 to fixed list indexes; note that 4 maps to 0. Any other value returns -1.
+    ''' The device type of an entry in a line's device type list, 15 for a route. The blank entry 0
+    ''' and any other index give -1.
     ''' </summary>
-    Private Function CalcSelectedIndex(ByVal Line As Integer) As Integer
-        Dim SelectedIndex As Integer
-        Select Case Line
+    Private Function ListDeviceType(ByVal ListIndex As Integer) As Integer
+        Dim TypeCode As Integer
+        Select Case ListIndex
             Case 1
-                SelectedIndex = 2
+                TypeCode = DeviceType.Signal2
             Case 2
-                SelectedIndex = 4
+                TypeCode = DeviceType.Signal3
             Case 3
-                SelectedIndex = 6
+                TypeCode = DeviceType.Signal4
             Case 4
-                SelectedIndex = 0
+                TypeCode = DeviceType.Shunt
             Case 5
-                SelectedIndex = 15
+                TypeCode = 15
             Case 6
-                SelectedIndex = 10
+                TypeCode = DeviceType.Points
             Case 7
-                SelectedIndex = 11
+                TypeCode = DeviceType.TrackSection
             Case 8
-                SelectedIndex = 12
+                TypeCode = DeviceType.Misc
             Case Else
-                SelectedIndex = -1
+                TypeCode = -1
         End Select
-        Return SelectedIndex
+        Return TypeCode
     End Function
 End Class

@@ -4,7 +4,7 @@ Public Class frmInsertPoint
     ''' This type code selects the points list in Data.Devices and is written to DeviceIndex for the
     ''' cell.
     ''' </summary>
-    Private ObjectType As Integer = 10
+    Private ObjectType As Integer = DeviceType.Points
     ''' <summary>
     ''' -1 means no existing point at the current cell, so Create/Update adds a new one.
     ''' </summary>
@@ -142,11 +142,11 @@ Public Class frmInsertPoint
                 GetPointsDevice.UpdatePoint(TempObject.PointName, TempObject.OutputBit, TempObject.NRInvert, TempObject.MiscTrue, TempObject.MiscFalse)
             End If
             ' The save has already happened. An invalid Misc reference only produces a warning,
-            ' and anything CheckReference returns other than 14 counts as invalid.
-            If TempObject.MiscTrue <> "" And Data.CheckReference(TempObject.MiscTrue) <> 14 Then
+            ' and anything but a misc output counts as invalid.
+            If TempObject.MiscTrue <> "" And Data.CheckReference(TempObject.MiscTrue) <> DeviceType.MiscOP Then
                 MessageBox.Show("Warning - Misc. True Reference is not valid. This must be corrected before leaving Design Mode.", mrcc)
             End If
-            If TempObject.MiscFalse <> "" And Data.CheckReference(TempObject.MiscFalse) <> 14 Then
+            If TempObject.MiscFalse <> "" And Data.CheckReference(TempObject.MiscFalse) <> DeviceType.MiscOP Then
                 MessageBox.Show("Warning - Misc. False Reference is not valid. This must be corrected before leaving Design Mode.", mrcc)
             End If
             Data.DisplayDataErrors()

@@ -11,7 +11,7 @@ Partial Public Class frmInsertPointKey
     '**** Variables and Structures ***
 
     ' OBJECT Type and location that this form will process
-    Dim ObjectType As Integer = 13
+    Dim ObjectType As Integer = DeviceType.PointKey
     Dim ObjectLocation As Integer = -1
 
     Private Function GetPointKeyDevice() As PointKey

@@ -1,7 +1,7 @@
 Public Class frmInsertShuntSignal
     Inherits System.Windows.Forms.Form
 
-    Private ObjectType As Integer = 0
+    Private ObjectType As Integer = DeviceType.Shunt
     Private ObjectLocation As Integer = -1
     Private TempObject As New SignalShunt(DisplayLimits.CurrentX, DisplayLimits.CurrentY, "", 0, 0, False, -1, -1, False, New ArrayList(1), "", "", False)
     Public UpdateTile As Boolean = False

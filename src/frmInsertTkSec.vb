@@ -1,5 +1,5 @@
 Public Class frmInsertTkSec
-    Private ObjectType As Integer = 11
+    Private ObjectType As Integer = DeviceType.TrackSection
     Private ObjectLocation As Integer = -1
     Private TempObject As New TrackSection(CurrentX, CurrentY, CStr(143), False, -1)
     Public UpdateTile As Boolean = False

@@ -9,7 +9,7 @@ Public Class frmInsertTrack
     ''' This value is both the index into Startup.Data.Devices and the type code written to
     ''' DeviceIndex slot 0, so the two always match.
     ''' </summary>
-    Dim ObjectType As Integer = 9                               ' Used To Determine Device Type In Device Array
+    Dim ObjectType As Integer = DeviceType.Track                               ' Used To Determine Device Type In Device Array
     Dim ObjectLocation As Integer = -1                          ' Location Of Device Inside Specific Device Type Array
     ''' <summary>
     ''' The coordinates here are the ones at construction and are never refreshed. Create builds a
