@@ -1,7 +1,7 @@
 Public Class PanelTile
     Private SymbolCode As Integer = 156
     Private TileImage As Bitmap
-    Private TileLocationRectangle As New Rectangle(0, 0, 16, 16)
+    Private TileLocationRectangle As New Rectangle(0, 0, TileSize, TileSize)
 
     Public Sub New(ByVal Symbol As Integer, ByVal xLocation As Integer, ByVal yLocation As Integer)
         If xLocation >= 0 And xLocation <= Max_X And yLocation >= 0 And yLocation <= Max_Y Then
@@ -50,7 +50,7 @@ End Class
 
 Public Class BerthGraphicTile
     Private TileImage As Bitmap
-    Private TileLocationRectangle As New Rectangle(0, 0, 96, 16)
+    Private TileLocationRectangle As New Rectangle(0, 0, 96, TileSize)
 
     Public Sub New(ByVal xLocation As Integer, ByVal yLocation As Integer)
         TileLocationRectangle.X = xLocation * TileSize

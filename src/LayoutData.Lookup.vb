@@ -99,8 +99,8 @@ Partial Public Class LayoutData
     ''' </summary>
     Public Function RemoveFromIndex(ByVal type As Integer, ByVal location As Integer)
         Dim X, Y As Integer
-        For X = 0 To 79
-            For Y = 0 To 63
+        For X = 0 To Max_X - 1
+            For Y = 0 To Max_Y - 1
                 If Data.DeviceIndex(X, Y, 0) = type Then
                     If Data.DeviceIndex(X, Y, 1) > location Then
                         Data.DeviceIndex(X, Y, 1) -= 1

@@ -20,7 +20,7 @@ Partial Public Class LayoutData
     Public Devices As New ArrayList(11)
 
     ' Individual Device Locations
-    Public DeviceIndex(79, 63, 3) As Integer
+    Public DeviceIndex(Max_X - 1, Max_Y - 1, 3) As Integer
     ' (X, Y, Z)
     ' ========
     ' 0 Device Type
@@ -56,10 +56,10 @@ Partial Public Class LayoutData
         ' Mark every Location as Empty
         Dim X As Integer
         ' Empty is marked with -1 rather than 0 because 0 is the shunt signal type code. Loops of
-        ' 1 to 80 and 1 to 64, less one, cover indices 0 to 79 and 0 to 63.
-        For X = 1 To 80
+        ' 1 to Max_X and 1 to Max_Y, less one, cover indices 0 to 79 and 0 to 63.
+        For X = 1 To Max_X
             Dim Y As Integer
-            For Y = 1 To 64
+            For Y = 1 To Max_Y
                 DeviceIndex(X - 1, Y - 1, 0) = -1
                 DeviceIndex(X - 1, Y - 1, 1) = 0
             Next Y

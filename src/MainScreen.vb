@@ -75,7 +75,7 @@ Public Class MainScreen
         Srv = New ServerClass
         DataProcessing = New Processing
         UpdateData = New Thread(AddressOf DataProcessing.ProcessData)
-        ReDim PanelTiles(79, 63)
+        ReDim PanelTiles(Max_X - 1, Max_Y - 1)
 
     End Sub
 
@@ -173,9 +173,9 @@ Public Class MainScreen
         Dim s As Integer
 
         y = 0
-        Do While y < 64
+        Do While y < Max_Y
             x = 0
-            Do While x < 80
+            Do While x < Max_X
                 If Data.GetDeviceType(x, y) = -1 Then
                     s = 156
                 Else
@@ -202,9 +202,9 @@ Public Class MainScreen
 
         ' Redraw all tiles
         x = 0
-        Do While x < 80
+        Do While x < Max_X
             y = 0
-            Do While y < 64
+            Do While y < Max_Y
                 GetTile(x, y).Draw(e.Graphics)
                 y += 1
             Loop
@@ -331,12 +331,12 @@ Public Class MainScreen
             End If
 
             ' Move to the next row
-            If NewTileFound Or CurrentX = 80 Then
+            If NewTileFound Or CurrentX = Max_X Then
                 If Not NewTileFound Then
                     CurrentX = 0
                     CurrentY += 1
                 End If
-                If NewTileFound Or CurrentY = 64 Then Exit Do
+                If NewTileFound Or CurrentY = Max_Y Then Exit Do
 
             End If
 
@@ -389,9 +389,9 @@ Public Class MainScreen
 
         ' Determine where the mouse hit
         x = 0
-        Do While x < 80
+        Do While x < Max_X
             y = 0
-            Do While y < 64
+            Do While y < Max_Y
                 TL = GetTile(x, y).TileLocation
                 If TL.Contains(MousePoint) Then
                     CurrentX = x
@@ -1553,7 +1553,7 @@ Public Class MainScreen
         ' Ignore requests that do not name a tile on the panel
         If Words.Length < 3 Then Return Nothing
         If Not Integer.TryParse(Words(0), x) OrElse Not Integer.TryParse(Words(1), y) Then Return Nothing
-        If x < 0 OrElse x >= 80 OrElse y < 0 OrElse y >= 64 Then Return Nothing
+        If x < 0 OrElse x >= Max_X OrElse y < 0 OrElse y >= Max_Y Then Return Nothing
 
         UserRequestQueue.Enqueue(New UserRequest(x, y, CType(Words(2), Char), user))
 
@@ -1611,9 +1611,9 @@ Public Class MainScreen
         Dim y As Integer
 
         x = 0
-        Do While x < 80
+        Do While x < Max_X
             y = 0
-            Do While y < 64
+            Do While y < Max_Y
                 ' Empty cells (156) are not sent, so a full screen lists only cells holding a
                 ' device, column by column. Symbols come from the layout data, not the tiles, so
                 ' the 157 marker is never sent. Sending stops once the user has been removed.

@@ -193,10 +193,10 @@ Public Class Request
         If RequestActionType = MOUSE_CLICK Then 'Checks for specific element errors - These specific data elements are only used when ActionType = MOUSE_CLICK
             ' The click limits are inclusive, X from 0 to 80 and Y from 0 to 64, so 80,64 passes
             ' and 81,64 fails.
-            If (RequestClickX < 0) Or (RequestClickX > 80) Then
+            If (RequestClickX < 0) Or (RequestClickX > Max_X) Then
                 ErrorMessage &= "Request " & RequestName & ": Click X Value " & RequestClickX & " is out of range" & vbCrLf
             End If
-            If (RequestClickY < 0) Or (RequestClickY > 64) Then
+            If (RequestClickY < 0) Or (RequestClickY > Max_Y) Then
                 ErrorMessage &= "Request " & RequestName & ": Click Y Value " & RequestClickY & " is out of range" & vbCrLf
             End If
         End If
