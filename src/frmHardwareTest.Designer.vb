@@ -15,11 +15,11 @@ Partial Friend Class frmHardwareTest
 	Private components As System.ComponentModel.IContainer
 
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents FileMenu As System.Windows.Forms.MenuItem
+    Friend WithEvents FileMenu_Connect As System.Windows.Forms.MenuItem
+    Friend WithEvents FileMenu_Disconnect As System.Windows.Forms.MenuItem
+    Friend WithEvents FileMenu_Separator As System.Windows.Forms.MenuItem
+    Friend WithEvents FileMenu_Exit As System.Windows.Forms.MenuItem
     Friend WithEvents ToolBar1 As System.Windows.Forms.ToolBar
     Friend WithEvents imlTB As System.Windows.Forms.ImageList
 	Friend WithEvents ToolBarButton1 As System.Windows.Forms.ToolBarButton
@@ -46,11 +46,11 @@ Partial Friend Class frmHardwareTest
 		Me.components = New System.ComponentModel.Container
 		Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmHardwareTest))
         Me.MainMenu1 = New System.Windows.Forms.MainMenu
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem
-        Me.MenuItem4 = New System.Windows.Forms.MenuItem
-        Me.MenuItem5 = New System.Windows.Forms.MenuItem
+        Me.FileMenu = New System.Windows.Forms.MenuItem
+        Me.FileMenu_Connect = New System.Windows.Forms.MenuItem
+        Me.FileMenu_Disconnect = New System.Windows.Forms.MenuItem
+        Me.FileMenu_Separator = New System.Windows.Forms.MenuItem
+        Me.FileMenu_Exit = New System.Windows.Forms.MenuItem
         Me.ToolBar1 = New System.Windows.Forms.ToolBar
         Me.ToolBarButton1 = New System.Windows.Forms.ToolBarButton
         Me.ToolBarButton2 = New System.Windows.Forms.ToolBarButton
@@ -74,34 +74,34 @@ Partial Friend Class frmHardwareTest
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenu})
         '
-        'MenuItem1
+        'FileMenu
         '
-        Me.MenuItem1.Index = 0
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem2, Me.MenuItem3, Me.MenuItem4, Me.MenuItem5})
-        Me.MenuItem1.Text = "&File"
+        Me.FileMenu.Index = 0
+        Me.FileMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenu_Connect, Me.FileMenu_Disconnect, Me.FileMenu_Separator, Me.FileMenu_Exit})
+        Me.FileMenu.Text = "&File"
         '
-        'MenuItem2
+        'FileMenu_Connect
         '
-        Me.MenuItem2.Index = 0
-        Me.MenuItem2.Text = "&Connect..."
+        Me.FileMenu_Connect.Index = 0
+        Me.FileMenu_Connect.Text = "&Connect..."
         '
-        'MenuItem3
+        'FileMenu_Disconnect
         '
-        Me.MenuItem3.Enabled = False
-        Me.MenuItem3.Index = 1
-        Me.MenuItem3.Text = "&Disconnect"
+        Me.FileMenu_Disconnect.Enabled = False
+        Me.FileMenu_Disconnect.Index = 1
+        Me.FileMenu_Disconnect.Text = "&Disconnect"
         '
-        'MenuItem4
+        'FileMenu_Separator
         '
-        Me.MenuItem4.Index = 2
-        Me.MenuItem4.Text = "-"
+        Me.FileMenu_Separator.Index = 2
+        Me.FileMenu_Separator.Text = "-"
         '
-        'MenuItem5
+        'FileMenu_Exit
         '
-        Me.MenuItem5.Index = 3
-        Me.MenuItem5.Text = "E&xit"
+        Me.FileMenu_Exit.Index = 3
+        Me.FileMenu_Exit.Text = "E&xit"
         '
         'ToolBar1
         '

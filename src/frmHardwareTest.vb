@@ -8,7 +8,7 @@ Partial Friend Class frmHardwareTest
 
 	End Sub
 
-	Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+	Private Sub FileMenu_Connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileMenu_Connect.Click
 
 		Startup.HW.Connect_To_Hardware()
 
@@ -16,8 +16,8 @@ Partial Friend Class frmHardwareTest
 		' form stays disconnected.
 		If Startup.HW.Connected = True Then
 			tmrRead.Enabled = True
-			Me.MenuItem2.Enabled = False
-			Me.MenuItem3.Enabled = True
+			Me.FileMenu_Connect.Enabled = False
+			Me.FileMenu_Disconnect.Enabled = True
 			' Toolbar buttons 0 and 1 must track Connect and Disconnect in the menu.
 			Me.ToolBar1.Buttons(0).Enabled = False
             Me.ToolBar1.Buttons(1).Enabled = True
@@ -39,21 +39,21 @@ Partial Friend Class frmHardwareTest
         ' Index 2 is a separator, so Case Else serves the Exit button at index 3.
         Select Case Me.ToolBar1.Buttons.IndexOf(e.Button)
             Case 0
-                Call MenuItem2_Click(Me.MenuItem2, New System.EventArgs())
+                Call FileMenu_Connect_Click(Me.FileMenu_Connect, New System.EventArgs())
             Case 1
-                Call MenuItem3_Click(Me.MenuItem3, New System.EventArgs())
+                Call FileMenu_Disconnect_Click(Me.FileMenu_Disconnect, New System.EventArgs())
             Case Else
-                Call MenuItem5_Click(Me.MenuItem5, New System.EventArgs())
+                Call FileMenu_Exit_Click(Me.FileMenu_Exit, New System.EventArgs())
         End Select
 
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+    Private Sub FileMenu_Disconnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileMenu_Disconnect.Click
 
         Startup.HW.Disconnect_Hardware()
         tmrRead.Enabled = False
-        Me.MenuItem2.Enabled = True
-        Me.MenuItem3.Enabled = False
+        Me.FileMenu_Connect.Enabled = True
+        Me.FileMenu_Disconnect.Enabled = False
         Me.ToolBar1.Buttons(0).Enabled = True
         Me.ToolBar1.Buttons(1).Enabled = False
         Type3_4_Bit.Enabled = False
@@ -66,7 +66,7 @@ Partial Friend Class frmHardwareTest
         RPCInputs.Enabled = False
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+    Private Sub FileMenu_Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileMenu_Exit.Click
 
         ' Check to see if connected to hardware. If it is, then Disconnect
         If Startup.HW.Connected = True Then

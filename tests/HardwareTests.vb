@@ -49,7 +49,7 @@ Public Class HardwareTests
             Click(GUI.RPCMenu_Test)
             ChoosePort(True)
             Dim Test = Dialog(Of frmHardwareTest)()
-            Click(Test.MenuItem2)                                                 ' Connect
+            Click(Test.FileMenu_Connect)
             Stack.Send("low 5")
             Wait(Function() Test.RPCInputs.Text.Contains("Byte 0 : " & vbTab & " 1" & vbTab & " 1" & vbTab & " 0" & vbTab & " 1"), "input 5 low in the grid")
 
@@ -70,9 +70,9 @@ Public Class HardwareTests
             Click(Test.Type5ReadButton)
             Assert.Equal("You must enter a valid RPC Bit for your hardware", Answer())
 
-            Click(Test.MenuItem3)                                                 ' Disconnect
+            Click(Test.FileMenu_Disconnect)
             Assert.False(HW.Connected)
-            Click(Test.MenuItem5)                                                 ' Exit
+            Click(Test.FileMenu_Exit)
             Settle()
             Assert.False(Test.Visible)
         End Using
