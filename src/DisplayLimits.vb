@@ -33,7 +33,6 @@ Module DisplayLimits
     End Function
 
     Public Function MakeNX(ByVal EntrySig As String, ByVal ExitSig As String) As String
-        MakeNX = ""
         MakeNX = EntrySig + "*TO*" + ExitSig
     End Function
 

@@ -17,11 +17,9 @@ Public Class IsolatedExit
 
     Public Function SaveData() As String
         'Constructs and returns a tab-delimited string containing the object's attributes to the file.
-        Dim s As String = ""
         ' No fields sit between the two base blocks, so this line has five fewer fields than a
         ' Signal4Aspect line.
-        s = SaveData1() & vbTab & SaveData2()
-        Return s
+        Return SaveData1() & vbTab & SaveData2()
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements DisplayLimits.ISignal.SigNumber

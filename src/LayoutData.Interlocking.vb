@@ -40,9 +40,7 @@ Partial Public Class LayoutData
     End Function
 
     Public Function CheckRouteExists(ByVal EntrySig As String, ByVal ExitSig As String) As Boolean
-        Dim Reference As String = ""
-        Reference = MakeNX(EntrySig, ExitSig)
-        Return RoutesIndex.ContainsKey(Reference)
+        Return RoutesIndex.ContainsKey(MakeNX(EntrySig, ExitSig))
     End Function
 
     Public Function GetRoute(ByVal ID As Object) As Route

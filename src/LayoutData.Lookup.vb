@@ -62,12 +62,12 @@ Partial Public Class LayoutData
     ' Get Symbol at Location
 
     Public Function GetSymbolCode(ByVal x As Integer, ByVal y As Integer) As Integer ' Get Symbol Code for the Device in the Specified Location. By XY 
-        Return CInt(CType(GetDevice(x, y), Object).Symbol)
+        Return CInt(GetDevice(x, y).Symbol)
     End Function
 
     Public Function GetSymbolCode(ByVal Name As String) As Integer ' Get Symbol Code for the Device in the Specified Location. By Reference
         Dim loc As Point = CType(NameIndex.Item(Name), Point)
-        Return CInt(CType(GetDevice(loc.X, loc.Y), Object).symbol)
+        Return CInt(GetDevice(loc.X, loc.Y).Symbol)
     End Function
 
     ' Get Specific Objects

@@ -40,7 +40,7 @@ Partial Public Class LayoutData
                         For SubIndex = 1 To NumberOfElements
                             Dim RecordData() As String = Split(DataFile(Counter), vbTab)
                             ' Add Data to Layout
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New TrackSection(ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
+                            Index = CInt(Me.Devices(Key).Add(New TrackSection(ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             CType(RecordData(3), Boolean), ToInt(RecordData(4)))))
                             ' Key is the type code from the constructor's Devices order, and Index
                             ' is the list position returned by Add. x and y must lie in 0 to 79
@@ -74,7 +74,7 @@ Partial Public Class LayoutData
                         For SubIndex = 1 To NumberOfElements
                             Dim RecordData() As String = Split(DataFile(Counter), vbTab)
                             ' Add Data to Layout
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New PlainTrack(ToInt(RecordData(0)), ToInt(RecordData(1)), ToInt(RecordData(2)), _
+                            Index = CInt(Me.Devices(Key).Add(New PlainTrack(ToInt(RecordData(0)), ToInt(RecordData(1)), ToInt(RecordData(2)), _
                             CType(RecordData(3), Boolean), RecordData(4), CType(RecordData(5), Boolean), RecordData(6), RecordData(7), RecordData(8), _
                             RecordData(9), RecordData(10), RecordData(11))))
                             DeviceIndex(ToInt(RecordData(0)), ToInt(RecordData(1)), 0) = Key
@@ -93,7 +93,7 @@ Partial Public Class LayoutData
                             ' Constructor order differs from file order: symbol, track assignment
                             ' and section (fields 4 to 6) come before the reference and RPC bit
                             ' (fields 2 and 3).
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New Points(ToInt(RecordData(0)), ToInt(RecordData(1)), _
+                            Index = CInt(Me.Devices(Key).Add(New Points(ToInt(RecordData(0)), ToInt(RecordData(1)), _
                             ToInt(RecordData(4)), CType(RecordData(5), Boolean), RecordData(6), RecordData(2), ToInt(RecordData(3)), CType(RecordData(7), Boolean), _
                             RecordData(8), RecordData(9), RecordData(10), RecordData(11), RecordData(12), CType(RecordData(13), Boolean), _
                             RecordData(14), RecordData(15))))
@@ -126,7 +126,7 @@ Partial Public Class LayoutData
                         Counter += 5
                         For SubIndex = 1 To NumberOfElements
                             Dim RecordData() As String = Split(DataFile(Counter), vbTab)
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New PointKey(ToInt(RecordData(0)), ToInt(RecordData(1)), _
+                            Index = CInt(Me.Devices(Key).Add(New PointKey(ToInt(RecordData(0)), ToInt(RecordData(1)), _
                             RecordData(2))))
                             DeviceIndex(ToInt(RecordData(0)), ToInt(RecordData(1)), 0) = Key
                             DeviceIndex(ToInt(RecordData(0)), ToInt(RecordData(1)), 1) = Index
@@ -153,7 +153,7 @@ Partial Public Class LayoutData
                                 Counter += 1
                             End If
                             ' Add Exit to the Layout with its Proper Next1 Routes.
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New IsolatedExit( _
+                            Index = CInt(Me.Devices(Key).Add(New IsolatedExit( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), CInt(RecordData(4)), ExitPoints, RecordData(5), _
                             RecordData(6), CType(RecordData(7), Boolean))))
@@ -187,7 +187,7 @@ Partial Public Class LayoutData
                                 Counter += 1
                             End If
                             ' Add Signal to the Layout with its Proper Next1 Routes.
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New SignalShunt( _
+                            Index = CInt(Me.Devices(Key).Add(New SignalShunt( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), ToInt(RecordData(4)), CType( _
                             RecordData(8), Boolean), _
@@ -229,7 +229,7 @@ Partial Public Class LayoutData
                                 Counter += 1
                             End If
                             ' Add Signal to the Layout with its Proper Next1 Routes.
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New Signal2Aspect( _
+                            Index = CInt(Me.Devices(Key).Add(New Signal2Aspect( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), ToInt(RecordData(4)), CType( _
                             RecordData(8), Boolean), _
@@ -267,7 +267,7 @@ Partial Public Class LayoutData
                                 Counter += 1
                             End If
                             ' Add Signal to the Layout with its Proper Next1 Routes.
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New Signal3Aspect( _
+                            Index = CInt(Me.Devices(Key).Add(New Signal3Aspect( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), ToInt(RecordData(4)), CType( _
                             RecordData(8), Boolean), _
@@ -306,7 +306,7 @@ Partial Public Class LayoutData
                                 Counter += 1
                             End If
                             ' Add Signal to the Layout with its Proper Next1 Routes.
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New Signal4Aspect( _
+                            Index = CInt(Me.Devices(Key).Add(New Signal4Aspect( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), ToInt(RecordData(4)), CType( _
                             RecordData(8), Boolean), _
@@ -335,7 +335,7 @@ Partial Public Class LayoutData
                         For SubIndex = 1 To NumberOfElements
                             Dim RecordData() As String = Split(DataFile(Counter), vbTab)
                             ' Add Data to Layout
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New StaticMisc(ToInt(RecordData(0)), _
+                            Index = CInt(Me.Devices(Key).Add(New StaticMisc(ToInt(RecordData(0)), _
                                              ToInt(RecordData(1)), RecordData(2), ToInt(RecordData(3)), _
                                              ToInt(RecordData(4)))))
                             DeviceIndex(ToInt(RecordData(0)), ToInt(RecordData(1)), 0) = Key
@@ -358,7 +358,7 @@ Partial Public Class LayoutData
                         For SubIndex = 1 To NumberOfElements
                             Dim RecordData() As String = Split(DataFile(Counter), vbTab)
                             ' Add Data to Layout
-                            Index = CInt(CType(Me.Devices(Key), Object).Add(New MiscOutput(ToInt(RecordData(0)), _
+                            Index = CInt(Me.Devices(Key).Add(New MiscOutput(ToInt(RecordData(0)), _
                              ToInt(RecordData(1)), RecordData(2), ToInt(RecordData(3)), ToInt(RecordData(4)), _
                              CType(RecordData(5), Boolean), CType(RecordData(6), Boolean), ToInt(RecordData(7)), _
                              RecordData(8), RecordData(9), CType(RecordData(10), Boolean), _

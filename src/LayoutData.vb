@@ -164,11 +164,11 @@ Partial Public Class LayoutData
         Dim counter As Integer = 0
         For counter = 1 To PKey.Count
             ' CheckReference gives -1 for an unknown name and 99 for
-            ' "**AUTO**", so both are reported. PointID, X_Pos and Y_Pos are late bound.
-            If CheckReference(CStr(CType(PKey.Item(counter - 1), Object).PointID)) <> DeviceType.Points Then
-                errorlist += "Point Key at (" & CType(PKey.Item(counter - 1), Object).X_Pos & ", " _
-                & CType(PKey.Item(counter - 1), Object).Y_Pos & ") references Invalid Point, " _
-                & CType(PKey.Item(counter - 1), Object).PointID & vbNewLine
+            ' "**AUTO**", so both are reported.
+            If CheckReference(CType(PKey.Item(counter - 1), PointKey).PointID) <> DeviceType.Points Then
+                errorlist += "Point Key at (" & CType(PKey.Item(counter - 1), PointKey).X_Pos & ", " _
+                & CType(PKey.Item(counter - 1), PointKey).Y_Pos & ") references Invalid Point, " _
+                & CType(PKey.Item(counter - 1), PointKey).PointID & vbNewLine
             End If
         Next
         Return errorlist
@@ -271,11 +271,10 @@ Partial Public Class LayoutData
     ''' </summary>
     Public Function GetMiscState(ByVal MiscID As String) As Boolean
         Dim Misc As IMisc
-        Dim HoldBool As Boolean = False ' Hold State of Misc
         For Each Misc In Miscs
             If Misc.ID = MiscID Then Return Misc.State
         Next
-        Return HoldBool
+        Return False
     End Function
 
 #End Region

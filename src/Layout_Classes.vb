@@ -36,7 +36,6 @@ Public Class TrackSection
     Public Function SaveData() As String
         ' Header fields are x, y, ID, HasTC as "True"/"False", input address and element count.
         ' The count tells a reader how many "x,y" lines follow.
-        SaveData = ""
         Dim Count As Integer = 0
 
         'Write Track Section data
@@ -449,9 +448,6 @@ Public Class PlainTrack
 
     '**********SAVE TRACK ELEMENT DATA**********
     Public Function SaveData() As String
-        SaveData = ""
-        Dim Count As Integer = 0
-
         'Write Element data
         SaveData = CStr(X_Pos) & vbTab & CStr(Y_Pos) & vbTab & CStr(Symbol) & vbTab & CStr(IsTkAssn) _
         & vbTab & TkSecAssn & vbTab & CStr(PointAssnTF) & vbTab & PointRef1 & vbTab & PointPosRef1 & vbTab & PointRef2 & vbTab & PointPosRef2 & vbTab & PointRef3 & vbTab & PointPosRef3

@@ -181,8 +181,7 @@ Public Class MainScreen
                 Else
                     s = Data.GetSymbolCode(x, y)
                 End If
-                Dim NewTile As New PanelTile(s, x, y)
-                PanelTiles(x, y) = NewTile
+                PanelTiles(x, y) = New PanelTile(s, x, y)
                 x += 1
             Loop
             y += 1
@@ -359,18 +358,14 @@ Public Class MainScreen
         ' based on the X & Y variables in MainScreen
         ' The Function returns TRUE if a FREE TILE is found and SELECTED, otherwise it returns FALSE
 
-        Dim ReturnVal As Boolean
-
-        ReturnVal = False
+        SelectTile = False
         ' If the new area selected is a free track tile..
         If Data.GetDeviceType(CurrentX, CurrentY) = -1 Then
             ChangeSymbol(CurrentX, CurrentY, 157)
             SelectSymbol(CurrentX, CurrentY, True) 'Highlight new selected tile
             UpdateMenuLocks()
-            ReturnVal = True
+            SelectTile = True
         End If
-
-        SelectTile = ReturnVal
 
     End Function
 
@@ -915,11 +910,7 @@ Public Class MainScreen
 
     Private Sub IL_Check_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IL_Check.Click
 
-        Dim ValidationResults As String
-
-        ValidationResults = Data.ValidateAllData
-
-        If ValidationResults = "" Then
+        If Data.ValidateAllData = "" Then
             MessageBox.Show("All Data Is Valid - You can Leave Design Mode at any time", mrcc)
         Else
             Data.DisplayDataErrors()
@@ -942,7 +933,6 @@ Public Class MainScreen
 
     Private Sub RPCMenu_Config_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RPCMenu_Config.Click
 
-        Dim HardwareTestForm As New frmHardwareTest
         HW.SetupHardware(-1)
 
     End Sub
@@ -956,7 +946,7 @@ Public Class MainScreen
         UserListOutput = "Connected Users: -" & vbCr & vbCr
         For UserCount = 0 To Users.Count - 1
             UserListOutput = UserListOutput & CStr(UserCount) & vbTab & Users.GetKey(UserCount) & vbTab & _
-                CType(GetUser(CStr(Users.GetKey(UserCount))), User).IP & vbCr
+                GetUser(CStr(Users.GetKey(UserCount))).IP & vbCr
         Next
 
         If UserListOutput = "" Then UserListOutput = "No Users Connected"

@@ -113,15 +113,12 @@ Public Class MiscOutput
     Public Function SaveData() As String
         'Returns a formatted string containing all the data about the MiscOutput for saving to disk
 
-        Dim Data As String = ""
-        Data = CStr(X_Pos) & vbTab & CStr(Y_Pos) & vbTab & ID & vbTab & CStr(MiscTypeCode) & vbTab & CStr(RPCBit) & vbTab & _
+        Return CStr(X_Pos) & vbTab & CStr(Y_Pos) & vbTab & ID & vbTab & CStr(MiscTypeCode) & vbTab & CStr(RPCBit) & vbTab & _
         CStr(AndTF) & vbTab & CStr(ILActive1) & vbTab & CStr(ILDeviceType1) & vbTab & ILDeviceID1 & vbTab & ILCondition1 & vbTab & _
         CStr(ILActive2) & vbTab & CStr(ILDeviceType2) & vbTab & ILDeviceID2 & vbTab & ILCondition2 & vbTab & _
         CStr(ILActive3) & vbTab & CStr(ILDeviceType3) & vbTab & ILDeviceID3 & vbTab & ILCondition3 & vbTab & _
         CStr(ILActive4) & vbTab & CStr(ILDeviceType4) & vbTab & ILDeviceID4 & vbTab & ILCondition4 & vbTab & _
         CStr(ILActive5) & vbTab & CStr(ILDeviceType5) & vbTab & ILDeviceID5 & vbTab & ILCondition5
-
-        Return Data
 
     End Function
 
@@ -691,7 +688,6 @@ Public Class MiscOutput
 
         Dim TF As Boolean = False
         Dim AspectStatus As Integer = 0
-        Dim SignalOverlap As String = ""
 
         Select Case DevType
 

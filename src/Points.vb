@@ -533,7 +533,7 @@ Public Class Points
         ' stops it from calling back into this point. Any refusal from the pair blocks this
         ' move too. If the pair succeeds, it moves before this point does.
         If BlockFillIn = "" And Not WorksWithRef = "" And Not Sender = "Pair" Then
-            BlockFillIn = BlockFillIn & CType(Startup.Data.GetPoint(WorksWithRef), Points).CallNormal("Pair")
+            BlockFillIn = BlockFillIn & Startup.Data.GetPoint(WorksWithRef).CallNormal("Pair")
         End If
         If BlockFillIn = "" Then MoveNormal()
         Return BlockFillIn
@@ -566,7 +566,7 @@ Public Class Points
         ' This works the same as CallNormal. The pair is tried last, and it moves first when
         ' both can move.
         If BlockFillIn = "" And Not WorksWithRef = "" And Not Sender = "Pair" Then
-            BlockFillIn = BlockFillIn & CType(Startup.Data.GetPoint(WorksWithRef), Points).CallReverse("Pair")
+            BlockFillIn = BlockFillIn & Startup.Data.GetPoint(WorksWithRef).CallReverse("Pair")
         End If
         If BlockFillIn = "" Then MoveReverse()
         Return BlockFillIn

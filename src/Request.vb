@@ -87,13 +87,10 @@ Public Class Request
         'Called when the system is closing down
         'Returns a string containing the data to be saved to the file system
 
-        Dim Data As String = ""
-        Data = RequestName & vbTab & RequestWhenType & vbTab & RequestRPCBit & vbTab & RequestMiscID & vbTab & _
+        Return RequestName & vbTab & RequestWhenType & vbTab & RequestRPCBit & vbTab & RequestMiscID & vbTab & _
                         RequestWhenTF & vbTab & RequestActionType & vbTab & RequestClickX & vbTab & _
                         RequestClickY & vbTab & RequestClickLR & vbTab & RequestRoute & vbTab & _
                         RequestRouteSC & vbTab & RequestPoint & vbTab & RequestPointNCR
-
-        Return Data
 
     End Function
 

@@ -143,11 +143,9 @@ Public Class Route
 
     Public Function ILDataValid() As Boolean
         'This determines whether the data fromt eh Route is good enough to save, or whether a failure prevents a save takign place
-        Dim ErrMsg As String
-        ErrMsg = ValidateILData()
         ' The message text is thrown away here, so callers that need the reasons must call
         ' ValidateILData.
-        If ErrMsg = "" Then
+        If ValidateILData() = "" Then
             Return True
         Else
             Return False

@@ -56,13 +56,11 @@ Public Class Signal4Aspect
 
     Public Function SaveData() As String
         'Constructs and returns a tab-delimited string containing the object's attributes to the file.
-        Dim s As String = ""
         ' The field order is part of the file format: the first base block, then Multiplex as
         ' "True"/"False", RPC1 to RPC4 (unused ones written as -1), then the second base
         ' block. A reader must take them in this order.
-        s = SaveData1() & vbTab & CStr(Multiplex) & vbTab & CStr(RPCBit1) & vbTab & CStr(RPCBit2) & vbTab & _
+        Return SaveData1() & vbTab & CStr(Multiplex) & vbTab & CStr(RPCBit1) & vbTab & CStr(RPCBit2) & vbTab & _
              CStr(RPCBit3) & vbTab & CStr(RPCBit4) & vbTab & SaveData2()
-        Return s
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements DisplayLimits.ISignal.SigNumber

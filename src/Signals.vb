@@ -20,14 +20,10 @@ Public Class Signal : Inherits ScreenElements
     End Sub
 
     Public Function SaveData1() As String
-        Dim outstring As String = ""
-
         ' Fields are tab separated in this fixed order, with Booleans written as True or
         ' False. The subclass SaveData methods append their own fields after these.
-        outstring = CType(X_Pos, String) & vbTab & CType(Y_Pos, String) & vbTab & SignalNumber & vbTab & CType(DAspect, String) & vbTab & CType(SymbolCode, String) _
+        Return CType(X_Pos, String) & vbTab & CType(Y_Pos, String) & vbTab & SignalNumber & vbTab & CType(DAspect, String) & vbTab & CType(SymbolCode, String) _
         & vbTab & MiscTrue & vbTab & MiscFalse & vbTab & CType(AutoSig, String)
-
-        Return outstring
     End Function
 
     Public Function SaveData2() As String
@@ -65,7 +61,6 @@ Public Class Signal : Inherits ScreenElements
         ' test starts True, and each failed check clears it and shows its own message, so one
         ' call can show two messages.
         Dim test As Boolean = True
-        Dim dummy As Integer
         Dim SigLocation As Point
 
         'Check Signal ID has been given  and is Unique
@@ -73,8 +68,7 @@ Public Class Signal : Inherits ScreenElements
             test = False
             MessageBox.Show("No Signal ID given - Please Enter One", mrcc)
         Else
-            dummy = Data.CheckReference(SignalID)
-            If dummy <> -1 Then 'Signal ID is already in use
+            If Data.CheckReference(SignalID) <> -1 Then 'Signal ID is already in use
                 SigLocation = Data.NameIndex(SignalID)
                 ' An ID already registered is accepted only when it is registered at CurrentX,
                 ' CurrentY. So re-validating an element under its own ID passes.
@@ -256,13 +250,9 @@ Public Class SignalShunt : Inherits Signal : Implements ISignal
     End Sub
 
     Public Function SaveData() As String
-        Dim outstring = ""
-
         ' SaveData2 goes last because it spans several lines, starting with the route count.
-        outstring = SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab _
+        Return SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab _
          & CType(NoRed, String) & vbTab & SaveData2()
-
-        Return outstring
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements ISignal.SigNumber
@@ -465,11 +455,7 @@ Public Class Signal2Aspect : Inherits Signal : Implements ISignal
     End Sub
 
     Public Function SaveData() As String
-        Dim outstring = ""
-
-        outstring = SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab & SaveData2()
-
-        Return outstring
+        Return SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab & SaveData2()
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements ISignal.SigNumber
@@ -641,10 +627,7 @@ Public Class Signal3Aspect : Inherits Signal : Implements ISignal
     End Sub
 
     Public Function SaveData() As String
-        Dim outstring = ""
-
-        outstring = SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab & CType(RPCBit3, String) & vbTab & SaveData2()
-        Return outstring
+        Return SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab & CType(RPCBit3, String) & vbTab & SaveData2()
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements ISignal.SigNumber

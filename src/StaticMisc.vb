@@ -95,11 +95,9 @@ Public Class StaticMisc
 
     Public Function SaveData() As String
         'Constructs and returns a tab-delimited string containing the object's attributes to the file.
-        Dim s As String = ""
         ' Only the position, ID, type code and RPC bit are written. The symbol and type string
         ' are derived from the type code by the constructor.
-        s = CStr(X_Pos) & vbTab & CStr(Y_Pos) & vbTab & ID & vbTab & CStr(MiscTypeCode) & vbTab & CStr(RPCBit)
-        Return s
+        Return CStr(X_Pos) & vbTab & CStr(Y_Pos) & vbTab & ID & vbTab & CStr(MiscTypeCode) & vbTab & CStr(RPCBit)
     End Function
 
     Friend Sub UpdateDetails(ByVal DeviceID As String, ByVal SelectedType As Integer, _
@@ -354,10 +352,9 @@ Public Class StaticMisc
                 ' If Type of Auto is in Main or IL or Auto, whether the Auto Button is allowed to be pressed is determined
                 'by a series of conditions that occur in Main, as the Route Setting procedure is unique. If the Signal has not
                 'been locked in the same mode, it may not be pressed, unless it is an automatic button
-                Dim SigID As String = ""
                 ' Relies on the ID ending in " Auto" as Validate requires. Removing five
                 ' characters from "12 Auto" leaves signal "12".
-                SigID = Microsoft.VisualBasic.Left(ID, Len(ID) - Len(" Auto")) 'Get the Signal ID
+                Dim SigID As String = Microsoft.VisualBasic.Left(ID, Len(ID) - Len(" Auto")) 'Get the Signal ID
                 If Startup.Data.IsRouteSetFromSig(SigID) Then
                     'Route has been set
                     IMisc_State = True 'Turn the Button ON
