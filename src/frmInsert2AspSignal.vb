@@ -254,7 +254,7 @@ Public Class frmInsert2AspSignal
 
     Private Sub DetailsChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles SignalID.TextChanged, DefaultAspect.SelectedIndexChanged, Multiplexed.CheckedChanged, RPCBitRef1.TextChanged, RPCBitRef2.TextChanged
-        Dim rpc1ref$, RPC2ref$, tempaspect%
+        Dim RPC1$, RPC2$, tempaspect%
         If formlock = False Then
             ' Red (index 0) stores aspect 0. Any other selection stores 3.
             If DefaultAspect.SelectedIndex = 0 Then
@@ -265,16 +265,16 @@ Public Class frmInsert2AspSignal
             ' Empty text or any leading minus becomes -1, meaning no bit. So "-5" is stored as -1
             ' and "12" as 12.
             If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then
-                rpc1ref = "-1"
+                RPC1 = "-1"
             Else
-                rpc1ref = RPCBitRef1.Text
+                RPC1 = RPCBitRef1.Text
             End If
             If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef2.Text, Nothing) Then
-                RPC2ref = "-1"
+                RPC2 = "-1"
             Else
-                RpC2Ref = RPCBitRef2.Text
+                RPC2 = RPCBitRef2.Text
             End If
-            TempObject.UpdateDetails(SignalID.Text, tempaspect, TempObject.Symbol, Multiplexed.Checked, CInt(rpc1ref), CInt(rpc2ref), _
+            TempObject.UpdateDetails(SignalID.Text, tempaspect, TempObject.Symbol, Multiplexed.Checked, CInt(RPC1), CInt(RPC2), _
                             CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
         End If
     End Sub
@@ -304,18 +304,18 @@ Public Class frmInsert2AspSignal
     End Sub
 
     Private Sub EditRouteListButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditRouteListButton.Click
-        Dim FormPointer As New frmILSignal
+        Dim ILList As New frmILSignal
         ' The dialog gets a clone. Its results are copied back however it was closed, and they are
         ' read before Close.
-        FormPointer.UpdateData(TempObject.SignalID, CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
-        FormPointer.ShowDialog()
-        TempObject.RoutesFromSig = FormPointer.RouteList
-        TempObject.MiscTrue = FormPointer.AspectMiscTrue
-        TempObject.MiscFalse = FormPointer.AspectMiscFalse
-        TempObject.AutoSig = FormPointer.AutoSig
+        ILList.UpdateData(TempObject.SignalID, CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
+        ILList.ShowDialog()
+        TempObject.RoutesFromSig = ILList.RouteList
+        TempObject.MiscTrue = ILList.AspectMiscTrue
+        TempObject.MiscFalse = ILList.AspectMiscFalse
+        TempObject.AutoSig = ILList.AutoSig
         UpdateValidILText()
-        FormPointer.Dispose()
-        FormPointer = Nothing
+        ILList.Dispose()
+        ILList = Nothing
     End Sub
 
     Private Sub UpdateValidILText()

@@ -241,29 +241,29 @@ Public Class frmInsert3AspSignal
     Private Sub DetailsChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SignalID.TextChanged, RPCBitRef1.TextChanged, RPCBitRef2.TextChanged, _
         RPCBitRef3.TextChanged, Multiplexed.CheckedChanged, DefaultAspect.SelectedIndexChanged
         If formlock = False Then
-            Dim RPCBitRef1Fixed, RPCBitRef2Fixed, RPCBitRef3Fixed As String
+            Dim RPC1, RPC2, RPC3 As String
             'Allows for empty fields
             If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then
-                RPCBitRef1Fixed = "-1"
+                RPC1 = "-1"
             Else
-                RPCBitRef1Fixed = RPCBitRef1.Text
+                RPC1 = RPCBitRef1.Text
             End If
             If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef2.Text, Nothing) Then
-                RPCBitRef2Fixed = "-1"
+                RPC2 = "-1"
             Else
-                RPCBitRef2Fixed = RPCBitRef2.Text
+                RPC2 = RPCBitRef2.Text
             End If
             If RPCBitRef3.Text = "" Or RPCBitRef3.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef3.Text, Nothing) Then
-                RPCBitRef3Fixed = "-1"
+                RPC3 = "-1"
             Else
-                RPCBitRef3Fixed = RPCBitRef3.Text
+                RPC3 = RPCBitRef3.Text
             End If
             Dim aspectNumber As Integer = DefaultAspect.SelectedIndex
             ' The combo lists Red, Yellow, Green at indexes 0, 1, 2, but Green is stored as aspect
             ' 3, so index 2 becomes 3. UpdateForm reverses this.
             If aspectNumber = 2 Then aspectNumber = 3
             TempObject.UpdateDetails(SignalID.Text, aspectNumber, _
-            TempObject.Symbol, Multiplexed.Checked, CInt(RPCBitRef1Fixed), CInt(RPCBitRef2Fixed), CInt(RPCBitRef3Fixed), _
+            TempObject.Symbol, Multiplexed.Checked, CInt(RPC1), CInt(RPC2), CInt(RPC3), _
             CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
         End If
     End Sub
@@ -297,16 +297,16 @@ Public Class frmInsert3AspSignal
 
         ' ShowDialog blocks until the dialog closes. Its route list, Misc values and AutoSig are
         ' then copied into TempObject.
-        Dim ILForm As New frmILSignal
-        ILForm.UpdateData(TempObject.SignalID, CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
-        ILForm.ShowDialog()
-        TempObject.RoutesFromSig = ILForm.RouteList
-        TempObject.MiscTrue = ILForm.AspectMiscTrue
-        TempObject.MiscFalse = ILForm.AspectMiscFalse
-        TempObject.AutoSig = ILForm.AutoSig
+        Dim ILList As New frmILSignal
+        ILList.UpdateData(TempObject.SignalID, CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
+        ILList.ShowDialog()
+        TempObject.RoutesFromSig = ILList.RouteList
+        TempObject.MiscTrue = ILList.AspectMiscTrue
+        TempObject.MiscFalse = ILList.AspectMiscFalse
+        TempObject.AutoSig = ILList.AutoSig
         UpdateValidILText()
-        ILForm.Dispose()
-        ILForm = Nothing
+        ILList.Dispose()
+        ILList = Nothing
     End Sub
 
     Private Sub UpdateValidILText()

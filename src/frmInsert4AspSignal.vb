@@ -259,19 +259,19 @@ Public Class frmInsert4AspSignal
     Private Sub DetailsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RPCBitRef1.TextChanged, RPCBitRef2.TextChanged, _
     RPCBitRef3.TextChanged, RPCBitRef4.TextChanged, SignalID.TextChanged, DefaultAspect.SelectedIndexChanged, Multiplexed.CheckedChanged
         If formlock = False Then
-            Dim rx1 As String
-            Dim rx2 As String
-            Dim rx3 As String
-            Dim rx4 As String
+            Dim RPC1 As String
+            Dim RPC2 As String
+            Dim RPC3 As String
+            Dim RPC4 As String
             ' An empty or negative entry means no bit. For example, "" gives -1, "-7" gives -1 and
             ' "42" gives 42.
-            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then rx1 = "-1" Else rx1 = RPCBitRef1.Text
-            If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef2.Text, Nothing) Then rx2 = "-1" Else rx2 = RPCBitRef2.Text
-            If RPCBitRef3.Text = "" Or RPCBitRef3.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef3.Text, Nothing) Then rx3 = "-1" Else rx3 = RPCBitRef3.Text
-            If RPCBitRef4.Text = "" Or RPCBitRef4.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef4.Text, Nothing) Then rx4 = "-1" Else rx4 = RPCBitRef4.Text
+            If RPCBitRef1.Text = "" Or RPCBitRef1.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef1.Text, Nothing) Then RPC1 = "-1" Else RPC1 = RPCBitRef1.Text
+            If RPCBitRef2.Text = "" Or RPCBitRef2.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef2.Text, Nothing) Then RPC2 = "-1" Else RPC2 = RPCBitRef2.Text
+            If RPCBitRef3.Text = "" Or RPCBitRef3.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef3.Text, Nothing) Then RPC3 = "-1" Else RPC3 = RPCBitRef3.Text
+            If RPCBitRef4.Text = "" Or RPCBitRef4.Text.StartsWith("-") Or Not Integer.TryParse(RPCBitRef4.Text, Nothing) Then RPC4 = "-1" Else RPC4 = RPCBitRef4.Text
             ' Only the ID, aspect, multiplexing and bits come from the controls. Symbol, routes,
             ' misc lists and AutoSig are carried over from TempObject unchanged.
-            TempObject.UpdateDetails(SignalID.Text, DefaultAspect.SelectedIndex, TempObject.Symbol, Multiplexed.Checked, CInt(rx1), CInt(rx2), CInt(rx3), CInt(rx4), _
+            TempObject.UpdateDetails(SignalID.Text, DefaultAspect.SelectedIndex, TempObject.Symbol, Multiplexed.Checked, CInt(RPC1), CInt(RPC2), CInt(RPC3), CInt(RPC4), _
                 CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
         End If
     End Sub

@@ -209,20 +209,20 @@ Public Class frmInsertShuntSignal
         If formlock = False Then TempObject.ChangeSymbol(33)
     End Sub
     Private Sub EditRouteListButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditRouteListButton.Click
-        Dim Form2 As New frmILSignal
+        Dim ILList As New frmILSignal
         ' The dialog works on a copy of the route list, and its results replace TempObject's
         ' fields only after it returns.
-        Form2.UpdateData(TempObject.SignalID, CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
-        Form2.ShowDialog()
-        TempObject.RoutesFromSig = Form2.RouteList
-        TempObject.MiscTrue = Form2.AspectMiscTrue
-        TempObject.MiscFalse = Form2.AspectMiscFalse
-        TempObject.AutoSig = Form2.AutoSig
+        ILList.UpdateData(TempObject.SignalID, CType(TempObject.RoutesFromSig.Clone, ArrayList), TempObject.MiscTrue, TempObject.MiscFalse, TempObject.AutoSig)
+        ILList.ShowDialog()
+        TempObject.RoutesFromSig = ILList.RouteList
+        TempObject.MiscTrue = ILList.AspectMiscTrue
+        TempObject.MiscFalse = ILList.AspectMiscFalse
+        TempObject.AutoSig = ILList.AutoSig
         UpdateValidILText()
         ' A form shown with ShowDialog is hidden rather than disposed when it closes, so its
         ' results stay readable until it is disposed here.
-        Form2.Dispose()
-        Form2 = Nothing
+        ILList.Dispose()
+        ILList = Nothing
     End Sub
     Private Sub UpdateValidILText()
         ' An empty route list is reported before ILDataValid is asked.
