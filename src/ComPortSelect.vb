@@ -24,7 +24,7 @@ Public Class ComPortSelect
         ComPortDropDown.Items.Clear()
         ' Replaces the designer's COM1-COM4 list; index i is port i+1, so index 2 adds COM3.
         For i = 0 To 3
-            If mComs(i) Then
+            If ComPortFree(i) Then
                 'Com Port is available, so add it to the list...
                 ComPortDropDown.Items.Add("COM" & CStr(i + 1))
             End If

@@ -58,9 +58,9 @@ Public Class Hardware
                 Dim Probe As New SerialPort("COM" & CStr(i + 1))
                 Probe.Open()
                 Probe.Close()
-                mComs(i) = True
+                ComPortFree(i) = True
             Catch
-                mComs(i) = False
+                ComPortFree(i) = False
             End Try
         Next
         Dim PortSelect As New ComPortSelect

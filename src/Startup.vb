@@ -4,7 +4,7 @@ Module Startup
 
     Public Data As New LayoutData   'Layout Data in Main Storage
     Public HW As New Hardware(Data.MaxRPCBytes)  'Hardware Driver
-    Public mComs(3) As Boolean      'Exclusive Serial Port lock
+    Public ComPortFree(3) As Boolean      'COM1 to COM4: whether the port can be opened
     Public Mode As Integer = 0      'Current Mode
     Public ModeChangeFlag As Boolean = False    'In progress of changing modes
     Public ProcessingFlag As Boolean = False  'A Device Is being Processed by something (ie, modified)
