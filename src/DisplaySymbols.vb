@@ -29,9 +29,9 @@ Public Class PanelTile
         Return TileLocationRectangle
     End Function
 
-    Public Sub Draw(ByVal graphicsObect As Graphics)
+    Public Sub Draw(ByVal graphicsObject As Graphics)
         'Draw information from display list onto screen
-        graphicsObect.DrawImage(TileImage, TileLocationRectangle)
+        graphicsObject.DrawImage(TileImage, TileLocationRectangle)
     End Sub
 
     Public ReadOnly Property TileLocation() As Rectangle

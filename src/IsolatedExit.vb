@@ -19,7 +19,7 @@ Public Class IsolatedExit
         'Constructs and returns a tab-delimited string containing the object's attributes to the file.
         ' No fields sit between the two base blocks, so this line has five fewer fields than a
         ' Signal4Aspect line.
-        Return SaveData1() & vbTab & SaveData2()
+        Return SaveSignalData() & vbTab & SaveRouteList()
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements DisplayLimits.ISignal.SigNumber
@@ -35,7 +35,7 @@ Public Class IsolatedExit
 
     Public Sub UpdateDetails(ByVal SigID As String, ByVal DefAspect As Integer, ByVal SigSymbol As Integer, _
          ByVal Routes As ArrayList, ByVal ILMiscTrue As String, ByVal ILMiscFalse As String, ByVal ILAutoSig As Boolean)
-        'Called by the clsSignalDetails form to update the default aspect and symbol.
+        'Called by the frmInsertIsolatedExit form to update the default aspect and symbol.
         Me.UpdateSigDetails(SigID, DefAspect, SigSymbol, Routes, ILMiscTrue, ILMiscFalse, ILAutoSig)
     End Sub
 

@@ -387,50 +387,51 @@ Partial Public Class LayoutData
                         Counter += 5
                         For SubIndex = 1 To NumberOfElements
                             Dim RecordData() As String = Split(DataFile(Counter), vbTab)
-                            ' Each route record is followed by four comma lines: entry track,
-                            ' entry state, clear open and clear closed. Field 0 of each line is
-                            ' not read, field 1 is the count, and the items start at field 2.
-                            Dim EntryTr As New ArrayList(10)
-                            Dim EntrySt As New ArrayList(10)
-                            Dim ClrOp As New ArrayList(10)
-                            Dim ClrCl As New ArrayList(10)
-                            ' ** Entry Collections
+                            ' Each route record is followed by four comma lines: normal points,
+                            ' reverse points, conflicting routes and track sections. Field 0 of
+                            ' each line is not read, field 1 is the count, and the items start at
+                            ' field 2.
+                            Dim NormalPoints As New ArrayList(10)
+                            Dim ReversePoints As New ArrayList(10)
+                            Dim ConflictingRoutes As New ArrayList(10)
+                            Dim TrackSections As New ArrayList(10)
+                            ' ** Points Collections
                             Counter += 1
-                            Dim EntryTrGrp() As String = Split(DataFile(Counter), ",")
-                            If ToInt(EntryTrGrp(1)) > 0 Then
+                            Dim NormalPointsLine() As String = Split(DataFile(Counter), ",")
+                            If ToInt(NormalPointsLine(1)) > 0 Then
                                 ' Items sit at fields 2 to count + 1. Example: a count of 2 in
                                 ' field 1 takes the items in fields 2 and 3.
-                                For SubSubIndex = 2 To ToInt(CStr(CType(EntryTrGrp(1), Double) + 1))
-                                    EntryTr.Add(EntryTrGrp(SubSubIndex))
+                                For SubSubIndex = 2 To ToInt(CStr(CType(NormalPointsLine(1), Double) + 1))
+                                    NormalPoints.Add(NormalPointsLine(SubSubIndex))
                                 Next
                             End If
                             Counter += 1
-                            ' This array is Object, so EntryStGrp(1) + 1 is late bound. A numeric
-                            ' string plus 1 adds as numbers, e.g. "2" + 1 gives 3, not "21".
-                            Dim EntryStGrp() As Object = Split(DataFile(Counter), ",")
-                            If ToInt(EntryStGrp(1)) > 0 Then
-                                For SubSubIndex = 2 To ToInt(EntryStGrp(1) + 1)
-                                    EntrySt.Add(EntryStGrp(SubSubIndex))
+                            ' This array is Object, so ReversePointsLine(1) + 1 is late bound. A
+                            ' numeric string plus 1 adds as numbers, e.g. "2" + 1 gives 3, not "21".
+                            Dim ReversePointsLine() As Object = Split(DataFile(Counter), ",")
+                            If ToInt(ReversePointsLine(1)) > 0 Then
+                                For SubSubIndex = 2 To ToInt(ReversePointsLine(1) + 1)
+                                    ReversePoints.Add(ReversePointsLine(SubSubIndex))
                                 Next
                             End If
-                            ' ** Exit Collections
+                            ' ** Route and Track Collections
                             Counter += 1
-                            Dim ClrOpGrp() As String = Split(DataFile(Counter), ",")
-                            If ToInt(ClrOpGrp(1)) > 0 Then
-                                For SubSubIndex = 2 To ToInt(CStr(CType(ClrOpGrp(1), Double) + 1))
-                                    ClrOp.Add(ClrOpGrp(SubSubIndex))
+                            Dim ConflictingLine() As String = Split(DataFile(Counter), ",")
+                            If ToInt(ConflictingLine(1)) > 0 Then
+                                For SubSubIndex = 2 To ToInt(CStr(CType(ConflictingLine(1), Double) + 1))
+                                    ConflictingRoutes.Add(ConflictingLine(SubSubIndex))
                                 Next
                             End If
                             Counter += 1
-                            Dim ClrClGrp() As String = Split(DataFile(Counter), ",")
-                            If ToInt(ClrClGrp(1)) > 0 Then
-                                For SubSubIndex = 2 To ToInt(CStr(CType(ClrClGrp(1), Double) + 1))
-                                    ClrCl.Add(ClrClGrp(SubSubIndex))
+                            Dim TracksLine() As String = Split(DataFile(Counter), ",")
+                            If ToInt(TracksLine(1)) > 0 Then
+                                For SubSubIndex = 2 To ToInt(CStr(CType(TracksLine(1), Double) + 1))
+                                    TrackSections.Add(TracksLine(SubSubIndex))
                                 Next
                             End If
                             ' Now Create the Entry
                             AddRoute(RecordData(0), _
-                            New Route(RecordData(0), RecordData(1), RecordData(2), ClrOp, EntryTr, EntrySt, ClrCl, _
+                            New Route(RecordData(0), RecordData(1), RecordData(2), ConflictingRoutes, NormalPoints, ReversePoints, TrackSections, _
                             RecordData(3), RecordData(4), RecordData(5), RecordData(6), RecordData(7)))
                             ' Skips the spare line after the four comma lines, so each route takes
                             ' six lines. AddRoute above also fills RoutesIndex, so a repeated

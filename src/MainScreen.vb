@@ -1326,13 +1326,13 @@ Public Class MainScreen
     ''' <summary>
     ''' DataChangedFlag is the success signal: SaveAsText clears it only after a complete write.
     ''' While it stays set the user is offered a retry, and the loop ends on success or on a No
-    ''' answer. f starts as vbYes, so only that answer can end the loop with the data unsaved.
+    ''' answer. Answer starts as vbYes, so only that answer can end the loop with the data unsaved.
     ''' </summary>
     Public Sub SaveToTextFile(ByVal file As String) ' Save data to a text-file
 
-        Dim f As Integer
+        Dim Answer As Integer
 
-        f = vbYes
+        Answer = vbYes
 
         Do
 
@@ -1360,11 +1360,11 @@ Public Class MainScreen
                 ' Clearing the name makes the next pass show the dialog again rather than rewrite
                 ' the same path.
                 file = ""
-                f = MessageBox.Show("Error - Unable to Save Data to " & fn & vbCrLf & vbCrLf & _
+                Answer = MessageBox.Show("Error - Unable to Save Data to " & fn & vbCrLf & vbCrLf & _
                 "Ensure you have Write Access to this File or Directory" & vbCrLf & vbCrLf & _
                 "Try Again?", mrcc, MessageBoxButtons.YesNo, MessageBoxIcon.Error)
             End If
-        Loop Until Not DataChangedFlag Or f = vbNo
+        Loop Until Not DataChangedFlag Or Answer = vbNo
 
     End Sub 'SaveToTextFile
 
@@ -1617,12 +1617,12 @@ Public Class MainScreen
 
     End Sub
 
-    Private Function CurrentSymbol(ByVal xx As Integer, ByVal yy As Integer) As Integer
+    Private Function CurrentSymbol(ByVal x As Integer, ByVal y As Integer) As Integer
 
-        If Data.GetDeviceType(xx, yy) = -1 Then
+        If Data.GetDeviceType(x, y) = -1 Then
             CurrentSymbol = 156
         Else
-            CurrentSymbol = Data.GetSymbolCode(xx, yy)
+            CurrentSymbol = Data.GetSymbolCode(x, y)
         End If
 
     End Function

@@ -192,13 +192,13 @@ Public Class MiscOutput
     Public Function Validate() As Boolean
         'Returns true if all data entered for device is valid and OK
 
-        Dim ErrorFoundTF As Boolean = True
+        Dim ConfigOK As Boolean = True
 
 
-        ' ErrorFoundTF holds True while all data is valid. Every check runs, so the user sees
+        ' ConfigOK holds True while all data is valid. Every check runs, so the user sees
         ' every message before False is returned.
         If ID = "" Then
-            ErrorFoundTF = False
+            ConfigOK = False
             MessageBox.Show("No Device ID given - Please Enter One", mrcc)
         Else
             ' An ID already in the table is accepted only when it is registered at this device's
@@ -206,7 +206,7 @@ Public Class MiscOutput
             If Data.CheckReference(ID) <> -1 Then
                 Dim DeviceXY As Point = CType(Data.NameIndex(ID), Point)
                 If (DeviceXY.X <> CurrentX) Or (DeviceXY.Y <> CurrentY) Then
-                    ErrorFoundTF = False
+                    ConfigOK = False
                     MessageBox.Show("Device ID " & ID & " is already in use - Please Choose Another", mrcc)
                 End If
             End If
@@ -214,56 +214,56 @@ Public Class MiscOutput
 
         ' An RPCBit of -1 means no hardware bit and is not checked.
         If RPCBit <> -1 Then
-            If Data.ValidateRPCBit(RPCBit) = False Then ErrorFoundTF = False
+            If Data.ValidateRPCBit(RPCBit) = False Then ConfigOK = False
         End If
 
         'Evaluate Interlocking Conditions
         If ILActive1 And (ILDeviceType1 = -1 Or ILCondition1 = "" Or ILDeviceID1 = "") Then
-            ErrorFoundTF = False
+            ConfigOK = False
             MessageBox.Show("Line 1: Active Conditions must have data entered", mrcc)
         End If
 
         If ILActive2 And (ILDeviceType2 = -1 Or ILCondition2 = "" Or ILDeviceID2 = "") Then
-            ErrorFoundTF = False
+            ConfigOK = False
             MessageBox.Show("Line 2: Active Conditions must have data entered", mrcc)
         End If
 
         If ILActive3 And (ILDeviceType3 = -1 Or ILCondition3 = "" Or ILDeviceID3 = "") Then
-            ErrorFoundTF = False
+            ConfigOK = False
             MessageBox.Show("Line 3: Active Conditions must have data entered", mrcc)
         End If
 
         If ILActive4 And (ILDeviceType4 = -1 Or ILCondition4 = "" Or ILDeviceID4 = "") Then
-            ErrorFoundTF = False
+            ConfigOK = False
             MessageBox.Show("Line 4: Active Conditions must have data entered", mrcc)
         End If
 
         If ILActive5 And (ILDeviceType5 = -1 Or ILCondition5 = "" Or ILDeviceID5 = "") Then
-            ErrorFoundTF = False
+            ConfigOK = False
             MessageBox.Show("Line 5: Active Conditions must have data entered", mrcc)
         End If
 
         ' Inactive lines are checked as well, but a line with no type or no condition passes, so a
         ' blank line never fails.
         If CheckConditionValid(ILDeviceType1, ILCondition1) = False Then
-            ErrorFoundTF = False
+            ConfigOK = False
         End If
 
         If CheckConditionValid(ILDeviceType2, ILCondition2) = False Then
-            ErrorFoundTF = False
+            ConfigOK = False
         End If
 
         If CheckConditionValid(ILDeviceType3, ILCondition3) = False Then
-            ErrorFoundTF = False
+            ConfigOK = False
         End If
         If CheckConditionValid(ILDeviceType4, ILCondition4) = False Then
-            ErrorFoundTF = False
+            ConfigOK = False
         End If
         If CheckConditionValid(ILDeviceType5, ILCondition5) = False Then
-            ErrorFoundTF = False
+            ConfigOK = False
         End If
 
-        Return ErrorFoundTF
+        Return ConfigOK
     End Function
 
     ''' <summary>
@@ -363,7 +363,7 @@ Public Class MiscOutput
 
         'Checks whether the Device referred to in an interlocking condition exists
         'returns a message line if the Device Doesn't Exist, otherwise an empty string
-        Dim ErrorCode As Integer
+        Dim FoundType As Integer
 
         Dim MessageString As String = ""
 
@@ -379,10 +379,10 @@ Public Class MiscOutput
 
                 ' CheckReference returns -1 for an unknown ID, which never equals a device type,
                 ' so a missing device always gives a message.
-                ErrorCode = Data.CheckReference(DeviceID)
-                If (DevType <> ErrorCode) Then
+                FoundType = Data.CheckReference(DeviceID)
+                If (DevType <> FoundType) Then
                     ' For a Misc line a misc output is accepted as well as a misc input.
-                    If ((ErrorCode = DeviceType.MiscOP) And (DevType = DeviceType.Misc)) = False Then
+                    If ((FoundType = DeviceType.MiscOP) And (DevType = DeviceType.Misc)) = False Then
                         'Not Found in Misc As we are checking for Misc reference
                         MessageString = MessageString & "Misc Output " & ID & ", " & GetDeviceTypeStr(DevType) & " " & DeviceID & " Does Not Exist" & vbNewLine
                     End If
@@ -645,33 +645,32 @@ Public Class MiscOutput
         'Procedure called from interlocking class. 
         'Data is evaluated to see if Misc Can be turned on or Off
 
-        Dim State As Boolean = False
+        Dim NewState As Boolean = False
 
-        ' The local State hides the field of the same name; the field changes only through
-        ' Misc_State at the end. In AND mode the result starts True, so with no active lines the
+        ' The field State changes only through Misc_State at the end. In AND mode the result starts True, so with no active lines the
         ' output turns on. In OR mode it starts False, so with no active lines it stays off.
         If AndTF = True Then
-            State = True
+            NewState = True
             ' VB And does not short-circuit, so every active line is still evaluated after the
             ' result is already False.
-            If ILActive1 = True Then State = State And EvaluateCondition(ILDeviceType1, ILDeviceID1, ILCondition1)
-            If ILActive2 = True Then State = State And EvaluateCondition(ILDeviceType2, ILDeviceID2, ILCondition2)
-            If ILActive3 = True Then State = State And EvaluateCondition(ILDeviceType3, ILDeviceID3, ILCondition3)
-            If ILActive4 = True Then State = State And EvaluateCondition(ILDeviceType4, ILDeviceID4, ILCondition4)
-            If ILActive5 = True Then State = State And EvaluateCondition(ILDeviceType5, ILDeviceID5, ILCondition5)
+            If ILActive1 = True Then NewState = NewState And EvaluateCondition(ILDeviceType1, ILDeviceID1, ILCondition1)
+            If ILActive2 = True Then NewState = NewState And EvaluateCondition(ILDeviceType2, ILDeviceID2, ILCondition2)
+            If ILActive3 = True Then NewState = NewState And EvaluateCondition(ILDeviceType3, ILDeviceID3, ILCondition3)
+            If ILActive4 = True Then NewState = NewState And EvaluateCondition(ILDeviceType4, ILDeviceID4, ILCondition4)
+            If ILActive5 = True Then NewState = NewState And EvaluateCondition(ILDeviceType5, ILDeviceID5, ILCondition5)
         Else
             ' Or does not short-circuit either, so every active line is evaluated after the result
             ' is already True.
-            If ILActive1 = True Then State = State Or EvaluateCondition(ILDeviceType1, ILDeviceID1, ILCondition1)
-            If ILActive2 = True Then State = State Or EvaluateCondition(ILDeviceType2, ILDeviceID2, ILCondition2)
-            If ILActive3 = True Then State = State Or EvaluateCondition(ILDeviceType3, ILDeviceID3, ILCondition3)
-            If ILActive4 = True Then State = State Or EvaluateCondition(ILDeviceType4, ILDeviceID4, ILCondition4)
-            If ILActive5 = True Then State = State Or EvaluateCondition(ILDeviceType5, ILDeviceID5, ILCondition5)
+            If ILActive1 = True Then NewState = NewState Or EvaluateCondition(ILDeviceType1, ILDeviceID1, ILCondition1)
+            If ILActive2 = True Then NewState = NewState Or EvaluateCondition(ILDeviceType2, ILDeviceID2, ILCondition2)
+            If ILActive3 = True Then NewState = NewState Or EvaluateCondition(ILDeviceType3, ILDeviceID3, ILCondition3)
+            If ILActive4 = True Then NewState = NewState Or EvaluateCondition(ILDeviceType4, ILDeviceID4, ILCondition4)
+            If ILActive5 = True Then NewState = NewState Or EvaluateCondition(ILDeviceType5, ILDeviceID5, ILCondition5)
         End If
 
         ' Assigning through the property rather than the field is what moves the symbol and drives
         ' the hardware bit.
-        Misc_State = State
+        Misc_State = NewState
 
     End Sub
 

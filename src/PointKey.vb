@@ -122,7 +122,7 @@ Public Class PointKey
     Public Sub Update()
         'Called once per processor cycle to update the state of individual on screen elements
         'No Args
-        'Links GUI Screen Element class and Data_Items class
+        'Links GUI Screen Element class and LayoutData class
 
         UpdateKey(Startup.Data.GetPoint(AssociatedPointID).Key)
 

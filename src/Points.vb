@@ -207,10 +207,10 @@ Public Class Points
     ''' </summary>
     Public Function Validate() As Boolean
         'Validate Point Configuration before Updating Point details from Config Screen
-        Dim Valid1 As Boolean = True
+        Dim Valid As Boolean = True
 
         If Reference = "" Then
-            Valid1 = False
+            Valid = False
             MessageBox.Show("No Point ID given - Please Enter One", mrcc)
         Else
             ' The name is already known. It is accepted only when it belongs to the device at
@@ -218,7 +218,7 @@ Public Class Points
             If Data.CheckReference(Reference) <> -1 Then
                 If Not (CType(Data.NameIndex.Item(Reference), Point).X = CurrentX) Or _
                  Not (CType(Data.NameIndex.Item(Reference), Point).Y = CurrentY) Then
-                    Valid1 = False
+                    Valid = False
                     MessageBox.Show("Device ID " & Reference & " is already in use - Please Choose Another", mrcc)
                 End If
             Else
@@ -228,7 +228,7 @@ Public Class Points
                     With CType(Data.GetDevice(CurrentX, CurrentY), Points)
                         If .Reference <> Reference Then 'Check for any references to the changed point id from other devices 
                             If .AttachedTrackElements Then
-                                Valid1 = False
+                                Valid = False
                                 MessageBox.Show("Can not change ID while Track Elements still Reference the old ID", mrcc)
                             End If
                         End If
@@ -236,31 +236,31 @@ Public Class Points
                 End If
             End If
         End If
-        If Not ValidateTk() Then Valid1 = False
+        If Not ValidateTk() Then Valid = False
         ' The RPC bit is checked only when one is assigned (0 or more).
         If Not RPCOutputBit < 0 Then
-            If Not Data.ValidateRPCBit(Me.RPCOutputBit) Then Valid1 = False
+            If Not Data.ValidateRPCBit(Me.RPCOutputBit) Then Valid = False
         End If
         ' Reference 1 is required whenever an association is on, and reference 2 is optional.
         ' Each reference must name points, must have an expected
         ' position, and must not name this point.
         If PointAssnTF Then
             If Data.CheckReference(PointRef1) <> DeviceType.Points Or PointPosRef1 = "" Then
-                Valid1 = False
+                Valid = False
                 MessageBox.Show("PointAssociation Reference 1: " & PointRef1 & " is not Valid - Ensure it exists and has Valid position before referencing it", mrcc)
             Else
                 If PointRef1 = PointName Then
-                    Valid1 = False
+                    Valid = False
                     MessageBox.Show("Point Association Reference 1 is not Valid - Can not Reference itself!", mrcc)
                 End If
             End If
             If Not PointRef2 = "" Then
                 If Data.CheckReference(PointRef2) <> DeviceType.Points Or PointPosRef2 = "" Then
-                    Valid1 = False
+                    Valid = False
                     MessageBox.Show("PointAssociation Reference 2: " & PointRef2 & " is not Valid - Ensure it exists and has Valid position before referencing it", mrcc)
                 Else
                     If PointRef2 = PointName Then
-                        Valid1 = False
+                        Valid = False
                         MessageBox.Show("Point Association Reference 2 is not Valid - Can not Reference itself!", mrcc)
                     End If
                 End If
@@ -269,35 +269,35 @@ Public Class Points
         If Not WorksWithRef = "" Then
             ' Only points pass, so the target can be cast to Points below.
             If Data.CheckReference(WorksWithRef) <> DeviceType.Points Then
-                Valid1 = False
+                Valid = False
                 MessageBox.Show("Works With Point Reference: " & WorksWithRef & " is not Valid - Ensure it exists before referencing it", mrcc)
             Else
                 If WorksWithRef = PointName Then
-                    Valid1 = False
+                    Valid = False
                     MessageBox.Show("Point Works With Reference is not Valid - Can not Reference itself!", mrcc)
                 End If
                 ' Pairing is one-to-one. The target's own WorksWithRef must be empty or must
-                ' equal the name of the point currently stored at this position. Valid2 set to
+                ' equal the name of the point currently stored at this position. Conflict set to
                 ' False means the pairing already exists and is not an error.
                 If Not CType(Data.GetObject(WorksWithRef), Points).WorksWithRef = "" Then 'Other point is already paired with something else
                     'Check if it is paired with this one
-                    Dim Valid2 As Boolean = True
+                    Dim Conflict As Boolean = True
                     ' When no device exists at this position yet, any existing pairing on the
                     ' target counts as a conflict.
                     If Data.GetDeviceType(CurrentX, CurrentY) <> -1 Then
                         Dim OtherPt As Points = CType(Data.GetDevice(CurrentX, CurrentY), Points)
                         If CType(Data.GetObject(WorksWithRef), Points).WorksWithRef = OtherPt.PointName Then
-                            Valid2 = False 'It already is!
+                            Conflict = False 'It already is!
                         End If
                     End If
-                    If Valid2 Then
-                        Valid1 = False
+                    If Conflict Then
+                        Valid = False
                         MessageBox.Show("Point " & WorksWithRef & " is already Paired to another Point - Can Only Pair with One Point", mrcc)
                     End If
                 End If
             End If
         End If
-        Return Valid1
+        Return Valid
     End Function
     ''' <summary>
     ''' An empty report from ValidateILData is the only result treated as valid.
@@ -447,7 +447,7 @@ Public Class Points
                 HW.ClearBit(RPCOutputBit) 'Drop Relay if Points move Reverse to Normal
             End If
         End If
-        CurrentPos = "N" 'Set NOW to prevent constant repetition from Visual Programming Libraries routine updates
+        CurrentPos = "N" 'Set NOW to prevent constant repetition from the processing pass's updates
     End Sub
     Public Sub MoveReverse() 'Coil on physical layout activates when points move from normal to reverse
         'NB: Does not move points under program control - only updates the flag (which makes the control happen under the routine controlling the points
@@ -466,34 +466,34 @@ Public Class Points
                 HW.SetBit(RPCOutputBit) 'Activates Relay if Points move Normal to Reverse
             End If
         End If
-        CurrentPos = "R" 'Set NOW to prevent constant repetition from Visual Programming Libraries routine updates
+        CurrentPos = "R" 'Set NOW to prevent constant repetition from the processing pass's updates
     End Sub
     Public Function KeyNormal() As String 'Moves the Points Key to the Normal Position
-        Dim Fill As String
-        Dim MyFill As String = ""
+        Dim BlockFillIn As String
+        Dim KeyMessage As String = ""
         ' The "Key" sender skips the key-centred check, because the key itself is what is
         ' moving. The key is set only if the call succeeds. If the points are already Normal,
         ' the call returns empty at once and the key still moves.
-        Fill = CallNormal("Key")
-        If Fill = "" Then
+        BlockFillIn = CallNormal("Key")
+        If BlockFillIn = "" Then
             KeySetting = "N"
         Else
-            MyFill = "Unable to Key Point " & Reference & " Normal: -" & ControlChars.CrLf & ControlChars.CrLf & Fill
+            KeyMessage = "Unable to Key Point " & Reference & " Normal: -" & ControlChars.CrLf & ControlChars.CrLf & BlockFillIn
         End If
-        Return MyFill
+        Return KeyMessage
     End Function
     Public Function KeyReverse() As String 'Moves the Points Key to the Reverse Position
-        Dim Fill As String
-        Dim MyFill As String = ""
+        Dim BlockFillIn As String
+        Dim KeyMessage As String = ""
         ' This mirrors KeyNormal. The key stays where it was whenever any interlocking message
         ' comes back.
-        Fill = CallReverse("Key")
-        If Fill = "" Then
+        BlockFillIn = CallReverse("Key")
+        If BlockFillIn = "" Then
             KeySetting = "R"
         Else
-            MyFill = "Unable to Key Point " & Reference & " Reverse: -" & ControlChars.CrLf & ControlChars.CrLf & Fill
+            KeyMessage = "Unable to Key Point " & Reference & " Reverse: -" & ControlChars.CrLf & ControlChars.CrLf & BlockFillIn
         End If
-        Return MyFill
+        Return KeyMessage
     End Function
     Public Sub KeyCentre() 'Moves the Points Key to the Centre Position
         ' Centring the key needs no interlocking check and never moves the points.

@@ -103,7 +103,7 @@ Public Class Request
                     ByVal ReqClkLR As Boolean, ByVal ReqRouteID As String, ByVal ReqRouteSetCancel As Boolean, _
                     ByVal ReqPointID As String, ByVal ReqPointNCR As String)
         'returns nothing
-        'called when the user changes the properties or creates a new request from tools->requests dialogue
+        'called when the user changes the properties or creates a new request from the frmILRemoteRequests dialogue
 
         RequestName = ID
         RequestWhenType = ReqWhenType
@@ -130,26 +130,26 @@ Public Class Request
     ''' message for the first failure only.
     ''' </summary>
     Public Function ValidateID() As Boolean
-        'Called by the frmTools dialogue when the user attempts to create or rename a request
+        'Called by the frmILRemoteRequests dialogue when the user attempts to create or rename a request
         'Returns TRUE or FALSE
         'No Args
 
-        Dim Temp As Boolean = True  'Used to temporarily store the return value
+        Dim Valid As Boolean = True
 
-        If RequestName = "" Then  'Checks for just logical errors - Data_Items class
-            Temp = False
+        If RequestName = "" Then  'Checks for just logical errors - Request class
+            Valid = False
             MessageBox.Show("Error - Request ID Must be Entered", Startup.mrcc)
         ElseIf Startup.Data.Requests.ContainsKey(RequestName) Then
-            Temp = False
+            Valid = False
             MessageBox.Show("Error - Request ID already in Use", Startup.mrcc)
         End If
 
-        Return Temp
+        Return Valid
 
     End Function
 
     Public Function ILDataValid() As Boolean
-        'Called by frmReq when the user attempts to close the form
+        'Called by frmILRemoteRequests when the user presses Check
         'Returns TRUE or FALSE
         'No Args
 

@@ -157,7 +157,7 @@ Public Class Route
     ''' empty result means the route passed every check.
     ''' </summary>
     Public Function ValidateILData() As String
-        'Check the Data from within the IL - called from Form_SaveData & from ILSaveData
+        'Check the Data from within the IL - called from ILDataValid & from ValidateAllRoutes
         Dim ErrMsg As String = ""
         Dim u As Integer
         'A: Check all references are valid, and a route course has been specified - has to read something
@@ -435,35 +435,35 @@ Public Class Route
 
     Public Function CallRoute() As String
         'Call the route if all conditions are met
-        Dim Temp As String = ""
-        Dim tmp As String
+        Dim Failure As String = ""
+        Dim Reasons As String
         Dim u As Integer
         'First check that route is not double called, if not, check all conditions have been met
         If Not USet Then
             'check the route - check conflicting routes, tracks and miscs are clear
-            tmp = ""
+            Reasons = ""
             For u = 0 To Conflicting.Count - 1
-                If Data.GetRoute(Conflicting(u)).USet Then tmp += "Conflicting Route, " & Conflicting(u) & " is Set" & ControlChars.CrLf
+                If Data.GetRoute(Conflicting(u)).USet Then Reasons += "Conflicting Route, " & Conflicting(u) & " is Set" & ControlChars.CrLf
             Next
-            If Not TracksClear Then tmp += "Some Tracks within the Route are Occupied" + ControlChars.CrLf
+            If Not TracksClear Then Reasons += "Some Tracks within the Route are Occupied" + ControlChars.CrLf
             If ILMiscTrue <> "" Then
-                If Not Data.GetMiscState(ILMiscTrue) Then tmp += "Misc. Condition, " & ILMiscTrue & " is False" + ControlChars.CrLf
+                If Not Data.GetMiscState(ILMiscTrue) Then Reasons += "Misc. Condition, " & ILMiscTrue & " is False" + ControlChars.CrLf
             End If
             If ILMiscFalse <> "" Then
-                If Data.GetMiscState(ILMiscFalse) Then tmp += "Misc. Condition, " & ILMiscFalse & " is True" + ControlChars.CrLf
+                If Data.GetMiscState(ILMiscFalse) Then Reasons += "Misc. Condition, " & ILMiscFalse & " is True" + ControlChars.CrLf
             End If
             'If all is false, then set the route.
-            If tmp = "" Then
+            If Reasons = "" Then
                 'First call off all points
                 For u = 0 To NPoints.Count - 1
-                    tmp += Data.GetPoint(NPoints(u)).CallNormal("Route")
+                    Reasons += Data.GetPoint(NPoints(u)).CallNormal("Route")
                 Next
                 For u = 0 To RPoints.Count - 1
-                    tmp += Data.GetPoint(RPoints(u)).CallReverse("Route")
+                    Reasons += Data.GetPoint(RPoints(u)).CallReverse("Route")
                 Next
             End If
             'Secondly reserve all track
-            If tmp = "" Then
+            If Reasons = "" Then
                 For u = 0 To TkSections.Count - 1
                     Data.GetTKSection(TkSections(u)).USet = True
                     ' AButtonSet is True here for auto routes set through SetAutoRoutes, so their
@@ -474,14 +474,14 @@ Public Class Route
             Else
                 'Finally, display a message if we've failed for some reason
                 If Not ModeChangeFlag Then
-                    Temp = "Route " & RouteName & " failed to set : -" & ControlChars.CrLf & ControlChars.CrLf & tmp
+                    Failure = "Route " & RouteName & " failed to set : -" & ControlChars.CrLf & ControlChars.CrLf & Reasons
                 Else
-                    Temp = "Route " & RouteName & " failed to set : -" & ControlChars.CrLf & ControlChars.CrLf & tmp & _
+                    Failure = "Route " & RouteName & " failed to set : -" & ControlChars.CrLf & ControlChars.CrLf & Reasons & _
                     ControlChars.CrLf & ControlChars.CrLf & "PLEASE SET THIS ROUTE MANUALLY WHEN IT IS AVAILABLE"
                 End If
             End If
         End If
-        Return Temp
+        Return Failure
     End Function
 
     Public Sub CancelRoute()

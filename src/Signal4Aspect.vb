@@ -59,8 +59,8 @@ Public Class Signal4Aspect
         ' The field order is part of the file format: the first base block, then Multiplex as
         ' "True"/"False", RPC1 to RPC4 (unused ones written as -1), then the second base
         ' block. A reader must take them in this order.
-        Return SaveData1() & vbTab & CStr(Multiplex) & vbTab & CStr(RPCBit1) & vbTab & CStr(RPCBit2) & vbTab & _
-             CStr(RPCBit3) & vbTab & CStr(RPCBit4) & vbTab & SaveData2()
+        Return SaveSignalData() & vbTab & CStr(Multiplex) & vbTab & CStr(RPCBit1) & vbTab & CStr(RPCBit2) & vbTab & _
+             CStr(RPCBit3) & vbTab & CStr(RPCBit4) & vbTab & SaveRouteList()
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements DisplayLimits.ISignal.SigNumber
@@ -157,7 +157,7 @@ Public Class Signal4Aspect
           ByVal MultiTF As Boolean, ByVal RPCRef1 As Integer, ByVal RPCRef2 As Integer, ByVal RPCRef3 As Integer, _
            ByVal RPCRef4 As Integer, ByVal Routes As ArrayList, ByVal ILMiscTrue As String, ByVal ILMiscFalse As String, _
              ByVal ILAutoSig As Boolean)
-        'Called by the clsSignalDetails form to update the default aspect and symbol.
+        'Called by the frmInsert4AspSignal form to update the default aspect and symbol.
         Me.UpdateSigDetails(SigID, DefAspect, SigSymbol, Routes, ILMiscTrue, ILMiscFalse, ILAutoSig)
         Me.Multiplex = MultiTF
         Me.RPCBit1 = RPCRef1

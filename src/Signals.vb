@@ -19,28 +19,28 @@ Public Class Signal : Inherits ScreenElements
         AutoSig = ILAuto
     End Sub
 
-    Public Function SaveData1() As String
+    Public Function SaveSignalData() As String
         ' Fields are tab separated in this fixed order, with Booleans written as True or
         ' False. The subclass SaveData methods append their own fields after these.
         Return CType(X_Pos, String) & vbTab & CType(Y_Pos, String) & vbTab & SignalNumber & vbTab & CType(DAspect, String) & vbTab & CType(SymbolCode, String) _
         & vbTab & MiscTrue & vbTab & MiscFalse & vbTab & CType(AutoSig, String)
     End Function
 
-    Public Function SaveData2() As String
+    Public Function SaveRouteList() As String
         Dim Counter As Integer = 0
-        Dim tempstr As String = ""
+        Dim RouteList As String = ""
 
         ' The count line comes first, then one route per line, each ending in vbCrLf. An empty
         ' list gives just 0 and a line break.
-        tempstr = CType(RoutesFromSig.Count, String) & vbCrLf
+        RouteList = CType(RoutesFromSig.Count, String) & vbCrLf
 
         If RoutesFromSig.Count > 0 Then
             For Counter = 0 To RoutesFromSig.Count - 1
-                tempstr += RoutesFromSig.Item(Counter) & vbCrLf
+                RouteList += RoutesFromSig.Item(Counter) & vbCrLf
             Next
         End If
 
-        Return tempstr
+        Return RouteList
     End Function
 
     Friend Sub UpdateSigDetails(ByVal SigID As String, ByVal DefAspect As Integer, ByVal Symbol As Integer, ByVal Routes As ArrayList, ByVal ILMiscTrue As String, ByVal ILMiscFalse As String, ByVal ILAuto As Boolean)
@@ -58,14 +58,14 @@ Public Class Signal : Inherits ScreenElements
     End Sub
 
     Public Function ValidateSig() As Boolean
-        ' test starts True, and each failed check clears it and shows its own message, so one
+        ' ConfigOK starts True, and each failed check clears it and shows its own message, so one
         ' call can show two messages.
-        Dim test As Boolean = True
+        Dim ConfigOK As Boolean = True
         Dim SigLocation As Point
 
         'Check Signal ID has been given  and is Unique
         If SignalID = "" Then
-            test = False
+            ConfigOK = False
             MessageBox.Show("No Signal ID given - Please Enter One", mrcc)
         Else
             If Data.CheckReference(SignalID) <> -1 Then 'Signal ID is already in use
@@ -73,7 +73,7 @@ Public Class Signal : Inherits ScreenElements
                 ' An ID already registered is accepted only when it is registered at CurrentX,
                 ' CurrentY. So re-validating an element under its own ID passes.
                 If SigLocation.X <> CurrentX Or SigLocation.Y <> CurrentY Then
-                    test = False
+                    ConfigOK = False
                     MessageBox.Show("Device ID " & SignalID & " is already in use - Please Choose Another", mrcc)
                 End If
             End If
@@ -81,11 +81,11 @@ Public Class Signal : Inherits ScreenElements
 
         'Check Default Aspect Set
         If DAspect < 0 Or DAspect > 3 Then
-            test = False
+            ConfigOK = False
             MessageBox.Show("Default Aspect has not been set", mrcc)
         End If
 
-        Return test
+        Return ConfigOK
     End Function
 
     Public Function ILDataValid() As Boolean
@@ -250,9 +250,9 @@ Public Class SignalShunt : Inherits Signal : Implements ISignal
     End Sub
 
     Public Function SaveData() As String
-        ' SaveData2 goes last because it spans several lines, starting with the route count.
-        Return SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab _
-         & CType(NoRed, String) & vbTab & SaveData2()
+        ' SaveRouteList goes last because it spans several lines, starting with the route count.
+        Return SaveSignalData() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab _
+         & CType(NoRed, String) & vbTab & SaveRouteList()
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements ISignal.SigNumber
@@ -286,33 +286,33 @@ Public Class SignalShunt : Inherits Signal : Implements ISignal
     End Property
 
     Public Function validate() As Boolean
-        Dim test As Boolean = True
+        Dim ConfigOK As Boolean = True
 
         If ValidateSig() = False Then
-            test = False
+            ConfigOK = False
         End If
 
         ' A negative bit means no output, so the hardware check is skipped.
         If RPCBit1 >= 0 Then  'User Warned Earlier
             If (Not Data.ValidateRPCBit(RPCBit1)) Then
-                test = False
+                ConfigOK = False
             End If
         End If
 
         If RPCBit2 >= 0 Then
             If (Not Data.ValidateRPCBit(RPCBit2)) Then
-                test = False
+                ConfigOK = False
             End If
 
             ' Multiplexed operation drives the aspect from RPC1 alone, so a second bit is
             ' refused. RPC1 itself is still checked above.
             If Multiplex = True Then
-                test = False
+                ConfigOK = False
                 MessageBox.Show("RPC Address 2 is not required with Multiplexed Operation - Please Set to -1", mrcc)
 
             End If
         End If
-        Return test
+        Return ConfigOK
     End Function
 
     Public Sub UpdateDetails(ByVal SigID As String, ByVal DefAspect As Integer, ByVal SigSymbol As Integer, _
@@ -371,7 +371,7 @@ Public Class SignalShunt : Inherits Signal : Implements ISignal
                     End If
                 End If
 
-            Case Else 'Signal Set to FSSAClear
+            Case Else 'Signal Set to Clear
 
                 Select Case SigAspect
                     Case 0
@@ -455,7 +455,7 @@ Public Class Signal2Aspect : Inherits Signal : Implements ISignal
     End Sub
 
     Public Function SaveData() As String
-        Return SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab & SaveData2()
+        Return SaveSignalData() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab & SaveRouteList()
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements ISignal.SigNumber
@@ -483,30 +483,30 @@ Public Class Signal2Aspect : Inherits Signal : Implements ISignal
     End Property
 
     Public Function validate() As Boolean
-        Dim test As Boolean = True
+        Dim ConfigOK As Boolean = True
 
         If ValidateSig() = False Then
-            test = False
+            ConfigOK = False
         End If
 
         If RPCBit1 >= 0 Then 'User Warned Earlier
             If (Not Data.ValidateRPCBit(RPCBit1)) Then
-                test = False
+                ConfigOK = False
             End If
         End If
 
         If RPCBit2 >= 0 Then
             If (Not Data.ValidateRPCBit(RPCBit2)) Then
-                test = False
+                ConfigOK = False
             End If
 
             If Multiplex = True Then
-                test = False
+                ConfigOK = False
                 MessageBox.Show("RPC Address 2 is not required with Multiplexed Operation - Please Set to -1", mrcc)
             End If
         End If
 
-        Return test
+        Return ConfigOK
     End Function
 
     Public Sub UpdateDetails(ByVal SigID As String, ByVal DefAspect As Integer, ByVal SigSymbol As Integer, _
@@ -556,7 +556,7 @@ Public Class Signal2Aspect : Inherits Signal : Implements ISignal
                     End If
                 End If
 
-            Case Else 'Signal Set to FSSAClear
+            Case Else 'Signal Set to Clear
 
                 Select Case SigAspect
                     Case 0
@@ -627,7 +627,7 @@ Public Class Signal3Aspect : Inherits Signal : Implements ISignal
     End Sub
 
     Public Function SaveData() As String
-        Return SaveData1() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab & CType(RPCBit3, String) & vbTab & SaveData2()
+        Return SaveSignalData() & vbTab & CType(Multiplex, String) & vbTab & CType(RPCBit1, String) & vbTab & CType(RPCBit2, String) & vbTab & CType(RPCBit3, String) & vbTab & SaveRouteList()
     End Function
 
     Public ReadOnly Property SigNumber() As String Implements ISignal.SigNumber
@@ -661,37 +661,37 @@ Public Class Signal3Aspect : Inherits Signal : Implements ISignal
     End Property
 
     Public Function validate() As Boolean
-        Dim test As Boolean = True
+        Dim ConfigOK As Boolean = True
 
         If ValidateSig() = False Then
-            test = False
+            ConfigOK = False
         End If
 
         If RPCBit1 >= 0 Then
             If Not Data.ValidateRPCBit(RPCBit1) Then
-                test = False
+                ConfigOK = False
             End If
         End If
 
         If RPCBit2 >= 0 Then
             If Not Data.ValidateRPCBit(RPCBit2) Then
-                test = False
+                ConfigOK = False
             End If
         End If
 
         If RPCBit3 >= 0 Then
             If Not Data.ValidateRPCBit(RPCBit3) Then
-                test = False
+                ConfigOK = False
             End If
 
             ' When multiplexed, RPC1 and RPC2 carry the aspect, so a third bit is refused.
             If Multiplex = True Then
-                test = False
+                ConfigOK = False
                 MessageBox.Show("RPC Address 3 is not required with Multiplexed Operation - Please Set to -1", mrcc)
             End If
         End If
 
-        Return test
+        Return ConfigOK
     End Function
 
     Public Sub UpdateDetails(ByVal SigID As String, ByVal DefAspect As Integer, ByVal SigSymbol As Integer, _

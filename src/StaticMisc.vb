@@ -102,7 +102,7 @@ Public Class StaticMisc
 
     Friend Sub UpdateDetails(ByVal DeviceID As String, ByVal SelectedType As Integer, _
       ByVal RPCRef As Integer)
-        'Called by Clicking the Save Button on the clsMiscDetails Dialog - Updates the Device Details.
+        'Called by Clicking the Save Button on the frmInsertMisc Dialog - Updates the Device Details.
         ID = DeviceID                'Device ID
         MiscTypeCode = SelectedType  'Misc Type
         RPCBit = RPCRef         'Update the RPC Reference
@@ -167,11 +167,11 @@ Public Class StaticMisc
             MessageBox.Show("No Device ID given - Please Enter One", Startup.mrcc)
         Else
             'Check 2:
-            Dim Reference As Integer = Startup.Data.CheckReference(ID) 'Scan to ensure that the ID isn't already in Use
+            Dim FoundType As Integer = Startup.Data.CheckReference(ID) 'Scan to ensure that the ID isn't already in Use
             ' An ID already in use is accepted only when that device sits at
             ' DisplayLimits.CurrentX/CurrentY. This lets a device be re-saved under its own
             ' ID.
-            If Reference <> -1 Then 'There is an existing device with the same ID
+            If FoundType <> -1 Then 'There is an existing device with the same ID
                 'Check to see that the Device isn't in the same location as the new device - This allows the ID to be unchanged
                 Dim aPoint As Point = CType(Startup.Data.NameIndex(ID), Point) 'Get the location of the Device with same ID
                 If aPoint.X <> DisplayLimits.CurrentX Or aPoint.Y <> DisplayLimits.CurrentY Then
@@ -316,7 +316,7 @@ Public Class StaticMisc
     ''' state goes through IMisc_State, so the symbol follows it.
     ''' </summary>
     Public Sub Update() Implements DisplayLimits.IMisc.Update
-        'Called by ClockTick, and updates the state of the Event if appropriate
+        'Called by each processing pass, and updates the state of the Event if appropriate
         If (Me.Type = "Hidden" Or Me.Type = "LED") AndAlso Me.RPCBit <> -1 Then 'Only Specify Hidden Misc or LED Inputs
             If Startup.HW.ReadBit(Me.RPCBit) = 1 Then 'Switched OFF (RPC's have inverted logic)
                 IMisc_State = False

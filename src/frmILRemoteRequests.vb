@@ -26,8 +26,6 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
     End Function
 
     Public Sub UpdateData(ByVal RequestID As String)
-        Dim i2 As Boolean = True
-
         ' An unknown ID leaves TempRequestID empty, so OK will add rather than amend.
         If Not Startup.Data.CheckRequestExists(RequestID) Then
             TempRequestID = ""
@@ -57,7 +55,7 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
         Select Case TempRequest.WhenTF
             Case False
                 RadioFalse.Checked = True
-            Case i2
+            Case True
                 RadioTrue.Checked = True
         End Select
 
@@ -73,7 +71,7 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
         Select Case TempRequest.ClickLR
             Case False
                 RadioRight.Checked = True
-            Case i2
+            Case True
                 RadioLeft.Checked = True
         End Select
 
@@ -86,7 +84,7 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
         Select Case TempRequest.RouteSetCancel
             Case False
                 RadioCancel.Checked = True
-            Case i2
+            Case True
                 RadioSet.Checked = True
         End Select
 
@@ -180,16 +178,16 @@ Public Class frmILRemoteRequests : Inherits System.Windows.Forms.Form
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
 
-        Dim i2 As Boolean = True
+        Dim ValidID As Boolean = True
 
-        ' ValidateID is only called for a new or renamed request. An unchanged ID keeps i2 True.
+        ' ValidateID is only called for a new or renamed request. An unchanged ID keeps ValidID True.
         If Not (TempRequestID = TempRequest.ID) Or TempRequestID = "" Then
             'we are renaming an existing Request OR adding a new one
             'check the new ID doesn't already exist
-            If Not TempRequest.ValidateID() Then i2 = False
+            If Not TempRequest.ValidateID() Then ValidID = False
         End If
 
-        If i2 Then
+        If ValidID Then
             Select Case TempRequestID
                 Case ""
                     'adding a new Request
