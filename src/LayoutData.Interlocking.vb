@@ -1,7 +1,5 @@
 Option Strict On
 
-Imports System.Drawing.Drawing2D
-
 Partial Public Class LayoutData
 
 

@@ -1,7 +1,3 @@
-Imports System.Drawing.Point
-Imports System.Drawing.Drawing2D
-
-
 Partial Public Class LayoutData
 
 

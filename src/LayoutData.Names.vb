@@ -1,8 +1,5 @@
 Option Strict On
 
-Imports System.Drawing.Point
-
-
 Partial Public Class LayoutData
 
 

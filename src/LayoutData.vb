@@ -1,5 +1,3 @@
-Imports System.Drawing.Drawing2D
-
 Partial Public Class LayoutData
 
 #Region " Class level Data Variables "

@@ -16,10 +16,10 @@ Public Class Request
     Private Const RPC_INPUT As Integer = 0  'Identifies data to be derived from an RPC Bit
     Private Const MISC_DEVICE As Integer = 1    'ID a command to be derived from a Misc. Device
     ''' <summary>
-    ''' Defaults to MISC_DEVICE (1). Any value other than RPC_INPUT or MISC_DEVICE leaves the live
+    ''' Defaults to MISC_DEVICE. Any value other than RPC_INPUT or MISC_DEVICE leaves the live
     ''' state False in Update, so the request never fires.
     ''' </summary>
-    Private RequestWhenType As Integer = 1  'Specifies what element will be used to trigger the request
+    Private RequestWhenType As Integer = MISC_DEVICE  'Specifies what element will be used to trigger the request
     Private RequestRPCBit As Integer = -1   'RPC Bit number if the RPC element is selected
     Private RequestMiscID As String = ""    'MiscID if the Misc. Device element is selected
     ''' <summary>
@@ -31,7 +31,7 @@ Public Class Request
     Private Const MOUSE_CLICK As Integer = 0    'Creates a Mouse Click
     Private Const ROUTE_REQ As Integer = 1  'Processes a route
     Private Const POINT_REQ As Integer = 2  'Turns a point
-    Private RequestActionType As Integer = 0    'Specifies what element will be used to process the request
+    Private RequestActionType As Integer = MOUSE_CLICK    'Specifies what element will be used to process the request
     Private RequestClickX As Integer = 0    'Stores the X Co-ordinate for a Request Click
     Private RequestClickY As Integer = 0    'Stores the Y Co-ordinate for a Request Click
     Private RequestClickLR As Boolean = True    'Stores if a Request Click is a Left or Right Click
