@@ -152,7 +152,7 @@ Partial Public Class LayoutData
                             Else
                                 Counter += 1
                             End If
-                            ' Add Exit to the Layout with its Proper Next1 Routes.
+                            ' Add Exit to the Layout with its Routes.
                             Index = CInt(Me.Devices(Key).Add(New IsolatedExit( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), CInt(RecordData(4)), ExitPoints, RecordData(5), _
@@ -186,7 +186,7 @@ Partial Public Class LayoutData
                             Else
                                 Counter += 1
                             End If
-                            ' Add Signal to the Layout with its Proper Next1 Routes.
+                            ' Add Signal to the Layout with its Routes.
                             Index = CInt(Me.Devices(Key).Add(New SignalShunt( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), ToInt(RecordData(4)), CType( _
@@ -228,7 +228,7 @@ Partial Public Class LayoutData
                             Else
                                 Counter += 1
                             End If
-                            ' Add Signal to the Layout with its Proper Next1 Routes.
+                            ' Add Signal to the Layout with its Routes.
                             Index = CInt(Me.Devices(Key).Add(New Signal2Aspect( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), ToInt(RecordData(4)), CType( _
@@ -266,7 +266,7 @@ Partial Public Class LayoutData
                             Else
                                 Counter += 1
                             End If
-                            ' Add Signal to the Layout with its Proper Next1 Routes.
+                            ' Add Signal to the Layout with its Routes.
                             Index = CInt(Me.Devices(Key).Add(New Signal3Aspect( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), ToInt(RecordData(4)), CType( _
@@ -305,7 +305,7 @@ Partial Public Class LayoutData
                             Else
                                 Counter += 1
                             End If
-                            ' Add Signal to the Layout with its Proper Next1 Routes.
+                            ' Add Signal to the Layout with its Routes.
                             Index = CInt(Me.Devices(Key).Add(New Signal4Aspect( _
                             ToInt(RecordData(0)), ToInt(RecordData(1)), RecordData(2), _
                             ToInt(RecordData(3)), ToInt(RecordData(4)), CType( _

@@ -26,8 +26,8 @@ Public Class frmILSignal
         formlock = True
         Label1.Text = "Signal " & SignalNo & " will Only Clear when one of the Following Routes is Set AND any specified Misc. Conditions are True"
         ' ListBox1 is sorted, so its order can differ from RouteList.
-        For route2 As Integer = 0 To RouteList.Count - 1
-            ListBox1.Items.Add(RouteList(route2))
+        For Index As Integer = 0 To RouteList.Count - 1
+            ListBox1.Items.Add(RouteList(Index))
         Next
         fILMiscTrue.Text = AspectMiscTrue
         fILMiscFalse.Text = AspectMiscFalse
